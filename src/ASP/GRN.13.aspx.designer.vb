@@ -9,50 +9,6 @@ Namespace ASP
 Partial Public Class pharmacystore_grn_aspx
     Inherits Global.PharmacyStore_GRN
 
-    '''<summary>
-    '''rptPOList control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents rptPOList As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''BTNloadPOList control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents BTNloadPOList As Global.System.Web.UI.WebControls.Button
-
-    '''<summary>
-    '''BTNRefreshPOList control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents BTNRefreshPOList As Global.System.Web.UI.WebControls.Button
-
-    '''<summary>
-    '''divPOList control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divPOList As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''BtnCloseBarcode control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents BtnCloseBarcode As Global.System.Web.UI.WebControls.ImageButton
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control608() As DataBoundLiteralControl

@@ -10,40 +10,6 @@ Partial Public Class pharmacystore_grn_aspx
     Private Shared __stringResource As Object
     Private Shared __fileDependencies As Object
 
-    '''<summary>
-    '''UpdHome control.
-    '''</summary>
-    Protected WithEvents UpdHome As Global.System.Web.UI.UpdatePanel
-
-    '''<summary>
-    '''txtCancelReason control.
-    '''</summary>
-    Protected WithEvents txtCancelReason As Global.System.Web.UI.HtmlControls.HtmlTextArea
-
-    '''<summary>
-    '''btnOkCancel control.
-    '''</summary>
-    Protected WithEvents btnOkCancel As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    '''<summary>
-    '''Hidden1 control.
-    '''</summary>
-    Protected WithEvents Hidden1 As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    '''<summary>
-    '''batchvisibility control.
-    '''</summary>
-    Protected WithEvents batchvisibility As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    '''<summary>
-    '''divCancelReason control.
-    '''</summary>
-    Protected WithEvents divCancelReason As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''form1 control.
-    '''</summary>
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control9(ByVal __ctrl As Control)

@@ -9,29 +9,6 @@ Namespace ASP
 Partial Public Class pharmacystore_grn_aspx
     Inherits Global.PharmacyStore_GRN
 
-    Protected WithEvents BTNConvert As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents lblCancel As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents btnTc As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents IMGhold As Global.System.Web.UI.WebControls.ImageButton
-
-    Protected WithEvents divFooterTools As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents btnBatchClose As Global.System.Web.UI.WebControls.ImageButton
-
-    Protected WithEvents txtOrginalAmount As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents TdItemInformation As Global.System.Web.UI.HtmlControls.HtmlTableCell
-
-    Protected WithEvents TdLastPurchaseDetails As Global.System.Web.UI.HtmlControls.HtmlTableCell
-
-    Protected WithEvents hdnPOPUPMode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnslnoforOC As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hidFrom As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlBTNConvert() As HtmlInputButton

@@ -6,32 +6,6 @@ Namespace ASP
 Partial Public Class pharmacystore_grn_aspx
     Inherits Global.PharmacyStore_GRN
 
-    '''<summary>
-    '''rptCommonCharges control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents rptCommonCharges As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''BTNCommonChargeApply control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents BTNCommonChargeApply As Global.System.Web.UI.WebControls.Button
-
-    '''<summary>
-    '''divApplyCommonCharges control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divApplyCommonCharges As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control537() As System.Web.UI.HtmlControls.HtmlInputHidden

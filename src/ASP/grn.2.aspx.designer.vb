@@ -10,25 +10,6 @@ Namespace ASP
 Partial Public Class pharmacystore_grn_aspx
     Inherits Global.PharmacyStore_GRN
 
-    '''<summary>
-    '''hdnDisplayEnteredBatchMode control.
-    '''</summary>
-    Protected WithEvents hdnDisplayEnteredBatchMode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    '''<summary>
-    '''updPanel1 control.
-    '''</summary>
-    Protected WithEvents updPanel1 As Global.System.Web.UI.UpdatePanel
-
-    '''<summary>
-    '''divGrnItems control.
-    '''</summary>
-    Protected WithEvents divGrnItems As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''rptGrnItems control.
-    '''</summary>
-    Protected WithEvents rptGrnItems As Global.System.Web.UI.WebControls.Repeater
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control222() As ImageButton
