@@ -9,7 +9,7 @@ Imports System.Web.UI.HtmlControls
 Partial Class PharmacyStore_GRN
     Inherits System.Web.UI.Page
 
-    Protected Sub BTNSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal InvokeFrom As String = "self")
+    Protected Sub BTNSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal InvokeFrom As String = "self") Handles BTNSave.ServerClick
         Try
             BTNSave.Disabled = True
 

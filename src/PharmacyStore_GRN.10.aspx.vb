@@ -86,7 +86,7 @@ Partial Class PharmacyStore_GRN
     End Sub
 
 
-    Protected Sub BTNeachDiscountApply_ServerClick(sender As Object, e As EventArgs, Optional ByVal batchitemID As String = "x")
+    Protected Sub BTNeachDiscountApply_ServerClick(sender As Object, e As EventArgs, Optional ByVal batchitemID As String = "x") Handles BTNeachDiscountApply.ServerClick
 
         Dim TotalBatchAmount As Double = 0.0
         Dim dblDis, dblDis1 As Double

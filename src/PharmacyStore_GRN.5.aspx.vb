@@ -13,7 +13,7 @@ Partial Class PharmacyStore_GRN
     ''' string. A key missing from paramData makes Dictionary.Item throw, and the catch below then
     ''' returns "Initializing Error".
     ''' </summary>
-    <System.Web.Services.WebMethod()> _
+    <System.Web.Services.WebMethod(EnableSession:=True)> _
     Public Shared Function LoadAjax(ByVal paramData As System.Collections.Generic.Dictionary(Of String, String)) As String
         Dim obj As New LabResultBLL
         Dim dt As New DataTable

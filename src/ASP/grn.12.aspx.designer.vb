@@ -384,7 +384,7 @@ Partial Public Class pharmacystore_grn_aspx
         __ctrl.TemplateControl = Me
         __ctrl.ID = "divTemporaryGRN"
         CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("class", "LGBorder")
-        CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 50%; overflow: hidden; height: auto; position: absolute; top: 30%; margin-left: 30%;display:none;height:46%;padding:1em; ")
+        CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 50%; overflow: hidden; position: absolute; top: 30%; margin-left: 30%;display:none;height:46%;padding:1em; ")
         Dim closeButton As Global.System.Web.UI.WebControls.ImageButton
         Dim temporaryGrnRepeater As Global.System.Web.UI.WebControls.Repeater
         Dim loadButton, refreshButton As Global.System.Web.UI.WebControls.Button

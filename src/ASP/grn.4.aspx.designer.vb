@@ -558,7 +558,6 @@ Partial Public Class pharmacystore_grn_aspx
         ctrl.TemplateControl = Me
         ctrl.ContentTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control224)
         ctrl.ID = "updDisplayEnteredBatch"
-        ctrl.Attributes("style") = ""
 
         Return ctrl
     End Function
