@@ -1,12 +1,14 @@
 #!/usr/bin/env bash
 # The GRN page's site: ./grn.sh start | stop | test
+#   (GRN_PORT, 8080 unless set, picks the port)
 #   start: installs missing Debian packages, builds, creates the data store and serves
 #          http://127.0.0.1:8080/PharmacyStore/GRN.aspx (nginx + fastcgi-mono-server4)
 #   stop:  stops the site
 #   test:  start, run the tests in tests/, stop; ends with "N passed, N failed"
 set -euo pipefail
 cd "$(dirname "$0")"
-TOP=$PWD RUN=$PWD/run WWW=$PWD/run/www
+PORT=${GRN_PORT:-8080} RUN=$PWD/run WWW=$PWD/run/www
+export GRN_PORT=$PORT
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 
 install() {
@@ -52,24 +54,24 @@ http {
   uwsgi_temp_path $RUN/nginx/uwsgi;
   scgi_temp_path $RUN/nginx/scgi;
   server {
-    listen 127.0.0.1:8080;
+    listen 127.0.0.1:$PORT;
     root $WWW;
     location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_split_path_info ^(.+?\.aspx)(/.*)\$;
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_param PATH_INFO \$fastcgi_path_info;
-      fastcgi_pass 127.0.0.1:9071;
+      fastcgi_pass 127.0.0.1:$((PORT + 1000));
     }
   }
 }
 CONF
-  (cd "$WWW" && setsid nohup fastcgi-mono-server4 /applications=/:"$WWW" /socket=tcp:127.0.0.1:9071 \
+  (cd "$WWW" && setsid nohup fastcgi-mono-server4 /applications=/:"$WWW" /socket=tcp:127.0.0.1:$((PORT + 1000)) \
       > "$RUN/fastcgi.out" 2>&1 < /dev/null & echo $! > "$RUN/fastcgi.pid")
   nginx -c "$RUN/nginx.conf" -p "$RUN/nginx"
   for i in $(seq 1 60); do
-    if curl -sf -o /dev/null http://127.0.0.1:8080/PharmacyStore/GRN.aspx; then
-      echo "site: http://127.0.0.1:8080/PharmacyStore/GRN.aspx"; return 0
+    if curl -sf -o /dev/null http://127.0.0.1:$PORT/PharmacyStore/GRN.aspx; then
+      echo "site: http://127.0.0.1:$PORT/PharmacyStore/GRN.aspx"; return 0
     fi
     sleep 1
   done
@@ -85,7 +87,8 @@ tests() {
   local rc=${PIPESTATUS[0]}
   set -e
   stop
-  awk -F'[ ,:]+' '/Total: [0-9]+, Errors/ {t=$3; f=$7+$5} END {printf "%d passed, %d failed\n", t-f, f}' "$RUN/tests.out"
+  sed -nE 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/p' "$RUN/tests.out" |
+    awk '{t+=$1; f+=$2+$3; s+=$4} END {printf "%d passed, %d failed\n", t-f-s, f}'
   return "$rc"
 }
 

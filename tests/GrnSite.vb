@@ -8,7 +8,7 @@ Imports System.Text.RegularExpressions
 ''' it rendered (plus the ones a test sets), and calls its page methods.
 ''' </summary>
 Public Class GrnSite
-    Public Const PageUrl As String = "http://127.0.0.1:8080/PharmacyStore/GRN.aspx"
+    Public Shared ReadOnly PageUrl As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("GRN_PORT"), "8080") & "/PharmacyStore/GRN.aspx"
     Private ReadOnly _client As HttpClient
     Public Property Html As String = ""
     Public Property Status As HttpStatusCode
