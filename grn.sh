@@ -66,8 +66,8 @@ http {
   }
 }
 CONF
-  (cd "$WWW" && setsid nohup fastcgi-mono-server4 /applications=/:"$WWW" /socket=tcp:127.0.0.1:$((PORT + 1000)) \
-      > "$RUN/fastcgi.out" 2>&1 < /dev/null & echo $! > "$RUN/fastcgi.pid")
+  (cd "$WWW" && { setsid nohup fastcgi-mono-server4 /applications=/:"$WWW" /socket=tcp:127.0.0.1:$((PORT + 1000)) \
+      > "$RUN/fastcgi.out" 2>&1 < /dev/null & echo $! > "$RUN/fastcgi.pid"; })
   nginx -c "$RUN/nginx.conf" -p "$RUN/nginx"
   for i in $(seq 1 60); do
     if curl -sf -o /dev/null http://127.0.0.1:$PORT/PharmacyStore/GRN.aspx; then
