@@ -12,7 +12,8 @@ Public Class NewGrnTests
         Assert.Equal(today, site.Value("txtDate"))
         Assert.Equal(today, site.Value("txtBillDate"))
         Assert.Equal(today, site.Value("txtReceivedOn"))
-        Assert.Equal("1001", site.Value("txtDocNo"))
+        ' 1001 on a fresh data store; each GRN that other tests save before this one moves it on.
+        Assert.InRange(CInt(site.Value("txtDocNo")), 1001, 1100)
         Assert.Equal("2", site.Value("hidAmtDecimal"))
         Assert.Equal("2", site.Value("hidTotalDecimal"))
         Assert.Equal("Y", site.Value("hidGST"))
