@@ -1,8 +1,8 @@
 ''' <summary>Jobs 13-14: saving a GRN (BTNSave), holding it (IMGhold), and the held GRNs (list, load, save).</summary>
 Public Class SaveHoldTests
     Private Const ItemRow As String = "rptGrnItems$ctl01$"
-    Private Const BatchRow As String = "rptPOPUPGrnBatches$ctl01$"
     Private Const SavedBatch As String = "rptGrnItems$ctl01$rptItemBatch$ctl01$"
+    Private Const SecondBatch As String = "rptGrnItems$ctl01$rptItemBatch$ctl02$"
 
     <Fact>
     Public Sub SavesANewGrnThatOpensAsSaved()
@@ -25,7 +25,7 @@ Public Class SaveHoldTests
 
     <Fact>
     Public Sub HoldsAGrnWithItsChargeThenLoadsAndSavesIt()
-        Dim site = NewGrn("H14-1")
+        Dim site = NewGrn("H14-1", "PCM2612", "PCM2701")
         site.Post("BTNforRetreiveData")
         Const Charge As String = "rptCommonCharges$ctl01$"
         site.Post(Charge & "imgAdd", New Dictionary(Of String, String) From {
@@ -34,7 +34,7 @@ Public Class SaveHoldTests
             {Charge & "txtFamount", "10"}}, image:=True)
         site.Post("BTNCommonChargeApply")
         ' The client's totals script would set the bill amount and the total before rounding.
-        site.Post("IMGhold", New Dictionary(Of String, String) From {{"txtBillAmount", "150"}, {"hidTotBeforeRound", "150"}}, image:=True)
+        site.Post("IMGhold", New Dictionary(Of String, String) From {{"txtBillAmount", "290"}, {"hidTotBeforeRound", "290"}}, image:=True)
         Shows(site, "ShowError('Info','GRN is put on hold.')")
 
         Dim user As New GrnSite
@@ -51,10 +51,12 @@ Public Class SaveHoldTests
         user.Post("BTNloadHeldGRN", New Dictionary(Of String, String) From {{HeldRow(user, slno) & "hidHeldGrnSelect", "Y"}})
         Assert.Equal("H14-1", user.Value("txtInvoiceNo"))
         Assert.Equal("SU01", user.Value("hidSupplierCode"))
-        Assert.Equal("150.00", user.Value("txtBillAmount"))
+        Assert.Equal("290.00", user.Value("txtBillAmount"))
         Assert.Equal("PCM2612", user.Value(SavedBatch & "hidBatchNo"))
+        Assert.Equal("PCM2701", user.Value(SecondBatch & "hidBatchNo"))
+        Assert.Null(user.Value("rptGrnItems$ctl02$hidItemCode"))
         Assert.Equal("10.00", Label(user, "LBLotherAmt"))
-        Assert.Equal("150.00", Label(user, "LBLtotal"))
+        Assert.Equal("290.00", Label(user, "LBLtotal"))
 
         user.Post("BTNSave")
         Shows(user, "ShowError('Info','Saved')")
@@ -63,7 +65,7 @@ Public Class SaveHoldTests
         Dim saved As New GrnSite
         saved.Open("?editmode=V&pucslno=" & slno)
         Assert.Equal("H14-1", saved.Value("txtInvoiceNo"))
-        Assert.Equal("PCM2612", saved.Value(SavedBatch & "hidBatchNo"))
+        Assert.Equal("PCM2701", saved.Value(SecondBatch & "hidBatchNo"))
         Assert.Equal("10.00", Label(saved, "LBLotherAmt"))
     End Sub
 
@@ -121,7 +123,8 @@ Public Class SaveHoldTests
         site.Post("BTNSave", New Dictionary(Of String, String) From {{ItemRow & "hidBatchRequired", "N"}, {SavedBatch & "hidBatchNo", ""}})
         Shows(site, "ShowError('Warning','Incomplete batch updation for the item<br> \'Paracetamol 500Mg Tablet\'')")
 
-        ' Two users load the same held GRN; once one has saved it, the other can neither hold ("I") nor save ("F") it.
+        ' Two users load the same held GRN; once one has saved it, the other can neither hold it ("I") nor save it
+        ' ("F"; under another invoice number, since its own is now a duplicate).
         site.Post("IMGhold", New Dictionary(Of String, String) From {{ItemRow & "hidBatchRequired", "Y"}, {SavedBatch & "hidBatchNo", "PCM2612"}}, image:=True)
         Shows(site, "'GRN is put on hold.'")
         Dim first = LoadHeld("RC-1"), second = LoadHeld("RC-1")
@@ -134,22 +137,28 @@ Public Class SaveHoldTests
     End Sub
 
     ''' <summary>A new GRN of supplier SU01 with one item entered as a user does (footer, batch popup, Select, Add):
-    ''' Paracetamol IT001, batch PCM2612, 10 packs at 12.50 with 12% GST (7.50 + 7.50), 140.00 in all.</summary>
-    Private Shared Function NewGrn(ByVal invoice As String) As GrnSite
+    ''' Paracetamol IT001 in batch PCM2612 (or the batches given), each 10 packs at 12.50 with 12% GST (7.50 + 7.50), 140.00.</summary>
+    Private Shared Function NewGrn(ByVal invoice As String, ByVal ParamArray batches As String()) As GrnSite
         Dim site As New GrnSite
         site.Open()
         Dim values = ItemFooter()
         values("hidSupplierCode") = "SU01" : values("txtSupplierName") = "MEDLINE DISTRIBUTORS"
         values("hidSupplierGSTtin") = "32AABCM1234F1Z5" : values("txtInvoiceNo") = invoice : values("txtBillAmount") = "140"
         site.Post(ItemRow & "BTNaddBatch", values, image:=True)
-        site.Post(BatchRow & "imgAdd", New Dictionary(Of String, String) From {
-            {BatchRow & "txtFbatchNo", "PCM2612"}, {BatchRow & "hidFBatchRequired", "Y"}, {BatchRow & "txtFexpDate", "31/12/2028"},
-            {BatchRow & "hidFqtyUnit", "P"}, {BatchRow & "txtFqty", "10"}, {BatchRow & "hidFfreeQtyUnit", "P"}, {BatchRow & "txtFfreeQty", "0"},
-            {BatchRow & "txtFrate", "12.5"}, {BatchRow & "txtFamount", "125"}, {BatchRow & "txtFCGSTrate", "7.5"}, {BatchRow & "txtFSGSTrate", "7.5"},
-            {BatchRow & "txtFtaxAmt", "15"}, {BatchRow & "hidFPurTaxPer", "12"}, {BatchRow & "hidFSaleTaxPer", "12"}, {BatchRow & "hidFMrpTaxPer", "0"},
-            {BatchRow & "hidFCGSTratio", "50"}, {BatchRow & "hidFSGSTratio", "50"}, {BatchRow & "hidFCGSTper", "6"}, {BatchRow & "hidFSGSTper", "6"},
-            {BatchRow & "hidFAlias", "G12"}, {BatchRow & "hidFFreeQtyTaxRequired", "N"}, {BatchRow & "txtForgMRP", "20"}, {BatchRow & "txtFmrp", "20"},
-            {BatchRow & "hidFMRPqtyUnit", "P"}, {BatchRow & "txtFcalculatedValue", "140"}}, image:=True)
+        For Each batchNo In If(batches.Length = 0, {"PCM2612"}, batches)
+            ' The popup's entry row comes after the batch rows added so far.
+            Dim row = site.Fields.Keys.First(Function(k) k.StartsWith("rptPOPUPGrnBatches$") AndAlso k.EndsWith("$txtFbatchNo")).Replace("txtFbatchNo", "")
+            Dim batch As New Dictionary(Of String, String)
+            For Each pair In {"txtFbatchNo=" & batchNo, "hidFBatchRequired=Y", "txtFexpDate=31/12/2028", "hidFqtyUnit=P", "txtFqty=10",
+                              "hidFfreeQtyUnit=P", "txtFfreeQty=0", "txtFrate=12.5", "txtFamount=125", "txtFCGSTrate=7.5", "txtFSGSTrate=7.5",
+                              "txtFtaxAmt=15", "hidFPurTaxPer=12", "hidFSaleTaxPer=12", "hidFMrpTaxPer=0", "hidFCGSTratio=50", "hidFSGSTratio=50",
+                              "hidFCGSTper=6", "hidFSGSTper=6", "hidFAlias=G12", "hidFFreeQtyTaxRequired=N", "txtForgMRP=20", "txtFmrp=20",
+                              "hidFMRPqtyUnit=P", "txtFcalculatedValue=140"}
+                Dim parts = pair.Split("="c)
+                batch(row & parts(0)) = parts(1)
+            Next
+            site.Post(row & "imgAdd", batch, image:=True)
+        Next
         site.Post("BTNselectBatches")
         site.Post(ItemRow & "imgAdd", image:=True)
         Return site
