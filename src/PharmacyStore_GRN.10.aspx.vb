@@ -41,15 +41,16 @@ Partial Class PharmacyStore_GRN
         End If
         ' Only a changed net is applied. The previous common amount is removed from both labels
         ' before the new one goes in. Other 150 with common 50, total 1000, new net 80: other
-        ' becomes 180 and total becomes 950 + 180 = 1130.
+        ' becomes 180 and total becomes 950 + 80 = 1030 (the total already holds the item-wise
+        ' charges). Digit grouping stays off so Val can read the labels back.
         If commonOtherCharges <> apply Then
             OldAmount = OldAmount - commonOtherCharges
             totalamount = totalamount - commonOtherCharges
             onlyDisAmount = apply + OldAmount
             hidOtherChargeCommon.Value = apply
-            LBLotherAmt.Text = FormatNumber(onlyDisAmount, hidTotalDecimal.Value)
-            onlyDisAmount = onlyDisAmount + Val(totalamount)
-            LBLtotal.Text = FormatNumber(onlyDisAmount, hidTotalDecimal.Value)
+            LBLotherAmt.Text = FormatNumber(onlyDisAmount, hidTotalDecimal.Value, , , TriState.False)
+            onlyDisAmount = apply + Val(totalamount)
+            LBLtotal.Text = FormatNumber(onlyDisAmount, hidTotalDecimal.Value, , , TriState.False)
         End If
         rptCommonCharge = Nothing
         divApplyCommonCharges.Visible = False
@@ -71,11 +72,15 @@ Partial Class PharmacyStore_GRN
         ' This dialog is toggled by display style rather than Visible, so its inputs stay rendered
         ' and can take focus on the client.
         divApplyDiscount.Style.Remove("display")
+        ' Under Mono the rendered style attribute does not follow Style.Remove, nor Style.Add
+        ' after a postback, so the style is written back after each change.
+        divApplyDiscount.Attributes("style") = divApplyDiscount.Style.Value
         _genFun.RunScript(Page, "$('#txtEachDisPer').focus();showOverLayDiv('BTNforCalDiscount');", True)
     End Sub
 
     Protected Sub btnDiscountApplyClose_Click(Sender As Object, e As ImageClickEventArgs) Handles btnDiscountApplyClose.Click
         divApplyDiscount.Style.Add("display", "none")
+        divApplyDiscount.Attributes("style") = divApplyDiscount.Style.Value
         _genFun.RunScript(Page, "hideOverLayDiv('btnDiscountApplyClose');", True)
     End Sub
 
@@ -190,8 +195,8 @@ Partial Class PharmacyStore_GRN
                         ' Batches with zero quantity get no discount. 5% on 10 × 20 gives 10.
                         cDiscountAmount = dblDis * cQty * cRate / 100
                     End If
-                    CType(rptInBatchItem.FindControl("hidDisPer"), HtmlInputHidden).Value = FormatNumber(dblDis, CType(Val(hidTotalDecimal.Value), Integer))
-                    CType(rptInBatchItem.FindControl("hidDisAmt"), HtmlInputHidden).Value = FormatNumber(cDiscountAmount, CType(Val(hidTotalDecimal.Value), Integer))
+                    CType(rptInBatchItem.FindControl("hidDisPer"), HtmlInputHidden).Value = FormatNumber(dblDis, CType(Val(hidTotalDecimal.Value), Integer), , , TriState.False)
+                    CType(rptInBatchItem.FindControl("hidDisAmt"), HtmlInputHidden).Value = FormatNumber(cDiscountAmount, CType(Val(hidTotalDecimal.Value), Integer), , , TriState.False)
 
                     'Tax Calculation
                     cMRPTaxPer = 0.0
@@ -251,7 +256,7 @@ Partial Class PharmacyStore_GRN
                         ' With GST on, a tax that is an odd count of its smallest units gets one
                         ' unit added so it can split evenly into central and state halves. With 2
                         ' decimals, 10.05 (1005 units) becomes 10.06.
-                        If (cmrptaxamt * (10 ^ Val(hidTotalDecimal.Value))) Mod 2 <> 0 Then
+                        If Math.Round(cmrptaxamt * (10 ^ Val(hidTotalDecimal.Value))) Mod 2 <> 0 Then
                             cmrptaxamt = cmrptaxamt + (1 / (10 ^ Val(hidTotalDecimal.Value)))
                         End If
 
@@ -264,7 +269,7 @@ Partial Class PharmacyStore_GRN
                     ' Batch total = qty × rate − discount + already allocated other charges + tax
                     ' + cess.
                     cTotalBatchAmount += OldValue + cmrptaxamt + cbatchcess
-                    CType(rptInBatchItem.FindControl("hidCalculatedValue"), HtmlInputHidden).Value = FormatNumber(cTotalBatchAmount, CType(Val(hidTotalDecimal.Value), Integer))
+                    CType(rptInBatchItem.FindControl("hidCalculatedValue"), HtmlInputHidden).Value = FormatNumber(cTotalBatchAmount, CType(Val(hidTotalDecimal.Value), Integer), , , TriState.False)
                     cTotalAmountOldSum = cTotalAmountOldSum + cTotalBatchAmount
 
 
@@ -364,6 +369,7 @@ Partial Class PharmacyStore_GRN
         ShowUpdatedAmount()
 
         divApplyDiscount.Style.Add("display", "none")
+        divApplyDiscount.Attributes("style") = divApplyDiscount.Style.Value
 
 
         ' Sender is Nothing when called from code, and then the overlay hide is skipped.

@@ -84,7 +84,7 @@ Partial Class PharmacyStore_GRN
 
     Protected Sub BTNselectItemOtherChargesItemWise_Click(sender As Object, e As EventArgs) Handles BTNselectItemOtherChargesItemWise.Click
         Dim otdAmount As Double = 0
-        Dim slnoforOC As Integer = 0
+        Dim slnoforOC As Double = 0
         If rptOtherChargesForItem.Items.Count > 0 Then
             For i As Integer = 0 To rptOtherChargesForItem.Items.Count - 1
                 Dim hidAmount As HtmlInputHidden = rptOtherChargesForItem.Items(i).FindControl("hidAmount")
@@ -109,9 +109,9 @@ Partial Class PharmacyStore_GRN
                         ' applying again replaces rather than stacks them. For example, a value of
                         ' 250 with 20 already applied gives a base of 230; new charges of 15 then
                         ' show as 245.
-                        slnoforOC = CInt(Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value) - Val(CType(theCtrlItem.FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value))
+                        slnoforOC = Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value) - Val(CType(theCtrlItem.FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value)
                     Else
-                        slnoforOC = CInt(Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value))
+                        slnoforOC = Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value)
                     End If
                     Dim txtcalvalue As HtmlInputText = theCtrlItem.FindControl("txtcalvalue")
                     txtcalvalue.Value = FormatNumber(Val(slnoforOC) + otdAmount, CInt(hidTotalDecimal.Value), , , TriState.False)
@@ -168,9 +168,9 @@ Partial Class PharmacyStore_GRN
                     Dim theCtrlItem As Control = rptPOPUPGrnBatches.Items(i)
                     Dim hidOtherChargesCalculated As HtmlInputHidden = theCtrlItem.FindControl("hidOtherChargesCalculated")
                     If Val(hidOtherChargesCalculated.Value) <> 0 Then
-                        slnoforOC = CInt(Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value) - Val(CType(theCtrlItem.FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value))
+                        slnoforOC = Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value) - Val(CType(theCtrlItem.FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value)
                     Else
-                        slnoforOC = CInt(Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value))
+                        slnoforOC = Val(CType(theCtrlItem.FindControl("txtcalvalue"), HtmlInputText).Value)
                     End If
                     Dim txtcalvalue As HtmlInputText = theCtrlItem.FindControl("txtcalvalue")
 

@@ -255,9 +255,9 @@ Partial Public Class PharmacyStore_GRN
                     ' When GST applies, a tax amount with an odd count of smallest units gets one
                     ' more unit, making the count even so it halves exactly at that precision.
                     ' Example with 2 decimals: 45.61 is 4561 units, which is odd, so it becomes
-                    ' 45.62 and halves to 22.81. The test runs on a Double product, so it depends
-                    ' on how exactly that product lands on a whole number.
-                    If (CalculatedTaxAmount * (Math.Pow(10, Val(hidTotalDecimal.Value))) Mod 2) <> 0 Then
+                    ' 45.62 and halves to 22.81. The product is rounded to a whole count first,
+                    ' since a Double such as 72.6 x 100 lands just off 7260.
+                    If (Math.Round(CalculatedTaxAmount * (Math.Pow(10, Val(hidTotalDecimal.Value)))) Mod 2) <> 0 Then
                         CalculatedTaxAmount = CalculatedTaxAmount + (1 / (Math.Pow(10, Val(hidTotalDecimal.Value))))
                     End If
                 End If

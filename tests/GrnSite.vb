@@ -39,7 +39,13 @@ Public Class GrnSite
             form("__EVENTTARGET") = target
         End If
         form("__EVENTARGUMENT") = ""
-        Return Keep(_client.PostAsync(_url, New FormUrlEncodedContent(form)).Result)
+        Return Keep(_client.PostAsync(_url, FormContent(form)).Result)
+    End Function
+
+    ''' <summary>The form url-encoded; Mono's FormUrlEncodedContent refuses a value as long as a grown __VIEWSTATE.</summary>
+    Private Shared Function FormContent(ByVal form As Dictionary(Of String, String)) As HttpContent
+        Dim body = String.Join("&", form.Select(Function(kv) WebUtility.UrlEncode(kv.Key) & "=" & WebUtility.UrlEncode(kv.Value)))
+        Return New StringContent(body, Encoding.UTF8, "application/x-www-form-urlencoded")
     End Function
 
     Public Function PageMethod(ByVal name As String, ByVal json As String) As String
