@@ -276,13 +276,16 @@ Namespace Cylaza.Mediware.CAS.Domain
                 "WHERE m.PUC_SLNO = @slno AND m.PUC_STATUS = @status", "@slno", Trim(pucSlno), "@status", status)
         End Function
 
-        ''' <summary>Batch rows in entry order; medstockqty is what is left of the batch's stock, ITC_FLAG "N" once some was issued.</summary>
+        ''' <summary>Batch rows in entry order; medstockqty is what is left of the batch's stock in single units (the page compares it with
+        ''' the received and free quantities turned into units: "B" × strip × pack, "P" × strip), ITC_FLAG "N" once some was issued.</summary>
         Private Function DetailInfo(ByVal pucSlno As String, ByVal status As String) As DataTable
             Return DataStore.Query(
                 "SELECT d.PUC_SLNO, g.GR_NO, po.PO_NO, d.PDC_DOCNO, d.pdc_docslno, d.PDC_TYPE, d.pdc_doctype, d.PDD_DOCDT, d.PDC_OFFERITEM, " &
                 "d.IT_CODE, i.ITC_DESC, i.ITC_ALIAS, d.ITC_SLNO, CAST(CASE WHEN s.STN_BAL < s.STN_QTY THEN 'N' ELSE 'Y' END AS TEXT) AS ITC_FLAG, " &
                 "d.ITC_BATCHNO, d.ITD_EXPDATE, d.ITC_PURTYPE, d.ITC_FRETYPE, d.ITC_MRPTYPE, i.ITC_PURTYPE AS PURTYPE, i.ITC_MRPTYPE AS MRPTYPE, " &
-                "d.ITN_PACK, d.ITN_STRIP, d.ITN_MRP, d.ITN_ORIGINALMRP, d.MCC_BATCHRQD, i.MCN_CESSPER, d.PUN_CESS, s.STN_BAL AS medstockqty, " &
+                "d.ITN_PACK, d.ITN_STRIP, d.ITN_MRP, d.ITN_ORIGINALMRP, d.MCC_BATCHRQD, i.MCN_CESSPER, d.PUN_CESS, " &
+                "d.PDN_QTY * " & Units("d.ITC_PURTYPE") & " + d.PDN_FREE * " & Units("d.ITC_FRETYPE") & " - (s.STN_QTY - s.STN_BAL) * " &
+                Units("d.ITC_PURTYPE") & " AS medstockqty, " &
                 "i.UNC_ALIAS, d.TX_CODE, t.TXC_DESC, t.TXC_ALIAS, t.TXC_FREEQTYTAX, t.TXN_PURPER, t.TXN_SALPER, t.TXN_MRPPER, " &
                 "d.PDN_QTY, d.PDN_FREE, d.PDN_RATE, d.PDN_TAXAMT, d.pdn_disper, d.pdn_disamt, d.PDN_IGSTAMT, d.PDN_IGSTPER, " &
                 "d.PDN_CGSTAMT, d.PDN_CGSTPER, d.PDN_SGSTAMT, d.PDN_SGSTPER, d.PDN_BARCODE, m.PUD_DATE, m.SU_CODE " &
@@ -290,6 +293,11 @@ Namespace Cylaza.Mediware.CAS.Domain
                 "LEFT JOIN TAX t ON t.TX_CODE = d.TX_CODE LEFT JOIN POMASTER po ON d.PDC_TYPE = 'P' AND po.POC_SLNO = d.PDC_DOCNO " &
                 "LEFT JOIN TMPGRN g ON d.PDC_TYPE = 'G' AND g.GRC_SLNO = d.PDC_DOCNO LEFT JOIN STOCK s ON s.PDN_ID = d.ID " &
                 "WHERE d.PUC_SLNO = @slno AND m.PUC_STATUS = @status ORDER BY d.PDN_ORDER, d.ID", "@slno", Trim(pucSlno), "@status", status)
+        End Function
+
+        ''' <summary>SQL for the single units in one of a GRN row's quantity types.</summary>
+        Private Shared Function Units(ByVal typeColumn As String) As String
+            Return "(CASE " & typeColumn & " WHEN 'B' THEN d.ITN_STRIP * d.ITN_PACK WHEN 'P' THEN d.ITN_STRIP ELSE 1 END)"
         End Function
 
         Private Function CommonCharges(ByVal pucSlno As String, ByVal status As String) As DataTable

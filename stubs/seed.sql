@@ -102,3 +102,6 @@ INSERT INTO STOCK (ST_CODE, IT_CODE, ITC_BATCHNO, ITD_EXPDATE, PUC_SLNO, PDN_ID,
     ('ST01', 'IT003', '',        NULL,                  NULL, NULL, 20, 12, 'SU03', '955', 'LS-331',  '2026-08-30 00:00:00', 118, 180, 180, 123.9, 20, 0, 'N', 'N'),
     ('ST01', 'IT005', 'INS2610', '2027-04-30 00:00:00', NULL, NULL, 10, 6,  'SU01', '970', 'MD-9012', '2026-10-05 00:00:00', 590, 750, 750, 619.5, 10, 0, 'N', 'N'),
     ('ST02', 'IT001', 'PCM2608', '2028-07-31 00:00:00', NULL, NULL, 10, 10, 'SU01', '2010', 'MD-8850', '2026-08-20 00:00:00', 12, 20, 20, 12.92, 10, 0, 'P', 'P');
+
+-- The monthly stock process of ST01 is done for April 2026: its GRNs can no longer be edited or cancelled.
+INSERT INTO MONTHLYPROCESS (ST_CODE, MP_MONTH, MP_TYPE) VALUES ('ST01', '2026-04', 'S');
