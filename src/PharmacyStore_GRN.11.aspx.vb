@@ -877,6 +877,7 @@ Partial Class PharmacyStore_GRN
                 rptGrnItems.DataBind()
                 ShowUpdatedAmount()
                 divTemporaryGRN.Style.Add("display", "none")
+                divTemporaryGRN.Attributes("style") = divTemporaryGRN.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
 
 
                 If mGrnList.Count > 0 Then

@@ -27,8 +27,9 @@ Partial Class PharmacyStore_GRN
                 If dtTable.Rows.Count <> rptPurchaseOrder.Items.Count Then
                     LoadPOs()
                 Else
-                    reassignChecks("GRN")
+                    reassignChecks("PO")
                     divPurchaseOrder.Style.Remove("display")
+                    divPurchaseOrder.Attributes("style") = divPurchaseOrder.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
                 End If
             End If
         Catch ex As Exception
@@ -57,6 +58,7 @@ Partial Class PharmacyStore_GRN
             Exit Sub
         End If
         divPurchaseOrder.Style.Remove("display")
+        divPurchaseOrder.Attributes("style") = divPurchaseOrder.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
     End Sub
     Protected Sub btnClosePurchaseOrder_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btnClosePurchaseOrder.Click
         _genFun.RunScript(Me, "hideOverLayDiv('ClosePurchaseOrder')", True)
@@ -65,6 +67,7 @@ Partial Class PharmacyStore_GRN
             _genFun.RunScript(Me, "cessUpdation();", True)
         End If
         divPurchaseOrder.Style.Add("display", "none")
+        divPurchaseOrder.Attributes("style") = divPurchaseOrder.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
     End Sub
     Protected Sub BTNRefreshPurchaseOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNRefreshPurchaseOrder.Click
         If Len(Trim(txtSupplierName.Value)) <= 0 Then
@@ -189,6 +192,7 @@ Partial Class PharmacyStore_GRN
                     rptPOList.DataSource = dtview
                     rptPOList.DataBind()
                     divPurchaseOrder.Style.Add("display", "none")
+                    divPurchaseOrder.Attributes("style") = divPurchaseOrder.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
                     _genFun.RunScript(Me, "loadConfirmationMsg();hideOverLayDiv('loadPurchaseOrder')", True)
                 Else
                     _genFun.RunScript(Me, "ShowError('Warning','Error while loading PO details');", True)

@@ -196,6 +196,7 @@ Partial Public Class PharmacyStore_GRN
                 Else
                     reassignChecks()
                     divTemporaryGRN.Style.Remove("display")
+                    divTemporaryGRN.Attributes("style") = divTemporaryGRN.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
                 End If
             End If
         Catch ex As Exception
@@ -233,6 +234,7 @@ Partial Public Class PharmacyStore_GRN
             _genFun.RunScript(Me, "cessUpdation();", True)
         End If
         divTemporaryGRN.Style.Add("display", "none")
+        divTemporaryGRN.Attributes("style") = divTemporaryGRN.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
     End Sub
 
     Public Sub LoadTemporaryGRN()
@@ -259,6 +261,7 @@ Partial Public Class PharmacyStore_GRN
             Exit Sub
         End If
         divTemporaryGRN.Style.Remove("display")
+        divTemporaryGRN.Attributes("style") = divTemporaryGRN.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
     End Sub
 
     Public Sub LoadHeldGRN()

@@ -68,30 +68,46 @@ INSERT INTO POMASTER (POC_SLNO, PO_NO, POD_DATE, SU_CODE, ST_CODE, POC_MFCODE, P
     (101, 'PO/26/0101', '2026-12-01 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
     (102, 'PO/26/0102', '2026-12-05 00:00:00', 'SU01', 'ST01', '', '',    'Y', 'N', 'N'),
     (103, 'PO/26/0103', '2026-12-08 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
-    (104, 'PO/26/0104', '2026-12-09 00:00:00', 'SU02', 'ST01', '', 'U01', 'Y', 'Y', 'N');
+    (104, 'PO/26/0104', '2026-12-09 00:00:00', 'SU02', 'ST01', '', 'U01', 'Y', 'Y', 'N'),
+    -- 105 and 106 approved, 107 waiting for approval (SU01): the purchase order tests' own.
+    (105, 'PO/26/0105', '2026-12-11 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
+    (106, 'PO/26/0106', '2026-12-12 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
+    (107, 'PO/26/0107', '2026-12-13 00:00:00', 'SU01', 'ST01', '', '',    'Y', 'N', 'N');
 
--- Line value = quantity x rate - discount + tax.
+-- Line value = quantity x rate - discount + tax + item-wise charges (POITEMCHARGES).
 INSERT INTO PODETAIL (POC_SLNO, IT_CODE, PDN_QTY, PDN_FREE, PDN_RATE, PDN_MRP, PDN_ORIGINALMRP, PDN_DISPER, PDN_DISAMT, PDN_VALUE, POTAX,
         PDN_IGSTAMT, PDN_IGSTPER, PDN_CGSTAMT, PDN_CGSTPER, PDN_SGSTAMT, PDN_SGSTPER) VALUES
-    (101, 'IT001', 20, 0, 12.5, 20, 20, 0, 0, 280, 'GST12', 0, 0, 15, 6, 15, 6),
+    (101, 'IT001', 20, 0, 12.5, 20, 20, 0, 0, 305, 'GST12', 0, 0, 15, 6, 15, 6),
     (101, 'IT003', 10, 0, 120, 180, 180, 0, 0, 1260, 'GST5', 0, 0, 30, 2.5, 30, 2.5),
     (102, 'IT002', 10, 0, 60, 95, 95, 0, 0, 672, 'GST12', 0, 0, 36, 6, 36, 6),
     (103, 'IT004', 200, 0, 4.5, 8, 8, 0, 0, 1008, 'GST12', 0, 0, 54, 6, 54, 6),
-    (103, 'IT005', 5, 0, 600, 750, 750, 0, 0, 3150, 'GST5', 0, 0, 75, 2.5, 75, 2.5),
-    (104, 'IT002', 5, 0, 60, 95, 95, 0, 0, 336, 'GST12', 36, 12, 0, 0, 0, 0);
+    (103, 'IT005', 5, 0, 600, 750, 750, 0, 0, 3190, 'GST5', 0, 0, 75, 2.5, 75, 2.5),
+    (104, 'IT002', 5, 0, 60, 95, 95, 0, 0, 336, 'GST12', 36, 12, 0, 0, 0, 0),
+    (105, 'IT001', 30, 0, 12, 20, 20, 0, 0, 403.2, 'GST12', 0, 0, 21.6, 6, 21.6, 6),
+    (105, 'IT005', 2, 0, 600, 750, 750, 0, 0, 1280, 'GST5', 0, 0, 30, 2.5, 30, 2.5),
+    (106, 'IT002', 10, 0, 60, 95, 95, 0, 0, 672, 'GST12', 0, 0, 36, 6, 36, 6),
+    (107, 'IT004', 50, 0, 4.5, 8, 8, 0, 0, 252, 'GST12', 0, 0, 13.5, 6, 13.5, 6);
 
-INSERT INTO POCOMMONCHARGES (POC_SLNO, CH_CODE, PON_AMOUNT) VALUES (101, 'CH01', 150), (103, 'CH01', 100);
-INSERT INTO POITEMCHARGES (POC_SLNO, IT_CODE, CH_CODE, PON_AMOUNT) VALUES (101, 'IT001', 'CH04', 25), (103, 'IT005', 'CH05', 40);
+INSERT INTO POCOMMONCHARGES (POC_SLNO, CH_CODE, PON_AMOUNT) VALUES (101, 'CH01', 150), (103, 'CH01', 100),
+    (105, 'CH01', 50), (106, 'CH01', 40), (106, 'CH02', 30);
+INSERT INTO POITEMCHARGES (POC_SLNO, IT_CODE, CH_CODE, PON_AMOUNT) VALUES (101, 'IT001', 'CH04', 25), (103, 'IT005', 'CH05', 40),
+    (105, 'IT005', 'CH05', 20);
 
--- Temporary GRN 201 of SU01 in ST01, not yet taken into a GRN.
+-- Temporary GRNs of SU01 in ST01, not yet taken into a GRN.
 INSERT INTO TMPGRN (GRC_SLNO, GR_NO, GRD_DATE, SU_CODE, ST_CODE, GRC_MFCODE, GRC_TYPE, GRC_POSLNO, GRC_GSTSUPPLIER, GRC_IGSTBILL, grc_taxonmrp, GRC_USED) VALUES
-    (201, 'TG/26/0201', '2026-12-10 00:00:00', 'SU01', 'ST01', '', 'D', NULL, 'Y', 'N', 'N', 'N');
+    (201, 'TG/26/0201', '2026-12-10 00:00:00', 'SU01', 'ST01', '', 'D', NULL, 'Y', 'N', 'N', 'N'),
+    -- 202 (IT005 in two batches) and 203: the temporary GRN tests' own.
+    (202, 'TG/26/0202', '2026-12-12 00:00:00', 'SU01', 'ST01', '', 'D', NULL, 'Y', 'N', 'N', 'N'),
+    (203, 'TG/26/0203', '2026-12-13 00:00:00', 'SU01', 'ST01', '', 'D', NULL, 'Y', 'N', 'N', 'N');
 
 INSERT INTO TMPGRNDETAIL (GRC_SLNO, ITC_SLNO, IT_CODE, ITC_BATCHNO, ITD_EXPDATE, GRC_OFFERITEM, GRNTX_CODE, ITN_MRP, GRNITN_ORIGINALMRP,
         GRN_RATE, GRN_AMOUNT, GRN_TAXPER, GRN_DISPER, GRN_DISAMT, GDN_CGSTAMT, GDN_CGSTPER, GDN_SGSTAMT, GDN_SGSTPER, GDN_IGSTAMT, GDN_IGSTPER,
         grn_actqty, grn_actfree, grn_mrkqty, grn_mrkfree) VALUES
     (201, '001', 'IT001', 'PCM2611', '2028-10-31 00:00:00', 'N', 'GST12', 20, 20, 12.5, 210, 12, 0, 0, 11.25, 6, 11.25, 6, 0, 0, 15, 0, 0, 0),
-    (201, '002', 'IT004', '', NULL, 'N', 'GST12', 8, 8, 4.5, 504, 12, 0, 0, 27, 6, 27, 6, 0, 0, 100, 0, 0, 0);
+    (201, '002', 'IT004', '', NULL, 'N', 'GST12', 8, 8, 4.5, 504, 12, 0, 0, 27, 6, 27, 6, 0, 0, 100, 0, 0, 0),
+    (202, '001', 'IT005', 'INS2612', '2028-06-30 00:00:00', 'N', 'GST5', 750, 750, 600, 1260, 5, 0, 0, 30, 2.5, 30, 2.5, 0, 0, 2, 0, 0, 0),
+    (202, '002', 'IT005', 'INS2701', '2029-01-31 00:00:00', 'N', 'GST5', 750, 750, 600, 1890, 5, 0, 0, 45, 2.5, 45, 2.5, 0, 0, 3, 0, 0, 0),
+    (203, '001', 'IT003', '', NULL, 'N', 'GST5', 180, 180, 120, 504, 5, 0, 0, 12, 2.5, 12, 2.5, 0, 0, 4, 0, 0, 0);
 
 -- Stock from earlier receipts (no GRN row behind them). IT001 and IT005 batches are partly issued.
 INSERT INTO STOCK (ST_CODE, IT_CODE, ITC_BATCHNO, ITD_EXPDATE, PUC_SLNO, PDN_ID, STN_QTY, STN_BAL, SU_CODE, DOC_NO, BILL_NO, DOC_DATE,
