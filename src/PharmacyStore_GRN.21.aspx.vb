@@ -1,5 +1,3 @@
-Imports Cylaza.Mediware.CAS.Domain
-
 Partial Public Class PharmacyStore_GRN
     Inherits System.Web.UI.Page
 

@@ -1,8 +1,5 @@
 ' Stand-in for the maker's shared page helper GenFunction (the real one is not available).
 ' Only the members that the GRN page calls, written from their callers.
-Imports System.Globalization
-Imports System.IO
-Imports System.Web.UI
 
 Public Class GenFunction
     Private Shared ReadOnly LogLock As New Object

@@ -1,6 +1,5 @@
 ' Stand-in for the sign-in, which is another program: a request for a page (not a page method)
 ' whose session has no UserCode gets the user, hospital and store named in web.config appSettings.
-Imports System.Configuration
 
 Public Class SignInModule
     Implements IHttpModule

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Http
-Imports System.Text
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' One browser session on the started site: opens the GRN page, posts it back with every form field
 ''' it rendered (plus the ones a test sets), and calls its page methods.

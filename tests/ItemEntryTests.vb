@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' Jobs 7-12 on a new GRN: item rows, the batch popup, item-wise and common charges, discounts and
 ''' the tax reset. Amounts follow the page's own rules: a batch is worth qty x rate - discount + tax +

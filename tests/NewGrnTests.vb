@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Text.RegularExpressions
-
 ''' <summary>Job 1: opening a new GRN.</summary>
 Public Class NewGrnTests
     <Fact>

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>Jobs 5 and 6: purchase orders and temporary GRNs of supplier SU01 loaded into a new GRN.</summary>
 Public Class PurchaseOrderTests
 

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>Jobs 15-18 on GRNs saved through the page: open one (edit, view), cancel it, convert it into a store issue,
 ''' print its barcodes.</summary>
 Public Class SavedGrnTests
