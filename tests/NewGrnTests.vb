@@ -1,7 +1,7 @@
 ''' <summary>Job 1: opening a new GRN.</summary>
 Public Class NewGrnTests
     <Fact>
-    Public Sub OpensANewGrnWithTodayNumberParametersAndHospitals()
+    Public Sub OpensANewGrnWithTodayNumberAndParameters()
         Dim site As New GrnSite
         site.Open()
         Assert.Equal(HttpStatusCode.OK, site.Status)
