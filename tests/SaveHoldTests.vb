@@ -138,7 +138,7 @@ Public Class SaveHoldTests
 
     ''' <summary>A new GRN of supplier SU01 with one item entered as a user does (footer, batch popup, Select, Add):
     ''' Paracetamol IT001 in batch PCM2612 (or the batches given), each 10 packs at 12.50 with 12% GST (7.50 + 7.50), 140.00.</summary>
-    Private Shared Function NewGrn(ByVal invoice As String, ByVal ParamArray batches As String()) As GrnSite
+    Friend Shared Function NewGrn(ByVal invoice As String, ByVal ParamArray batches As String()) As GrnSite
         Dim site As New GrnSite
         site.Open()
         Dim values = ItemFooter()

@@ -183,38 +183,13 @@ Public Class SavedGrnTests
     End Sub
 
     ''' <summary>Saves a new GRN of supplier SU01 entered as a user does (steps of SaveHoldTests): Paracetamol IT001 in the
-    ''' batches given (PCM2612 if none), each 10 strips at 12.50 with 12% GST, 140.00; with a freight charge of 10 when asked.
+    ''' batches given (PCM2612 if none), each 10 strips at 12.50 with 12% GST, 140.00 (SaveHoldTests.NewGrn); with a freight
+    ''' charge of 10 when asked.
     ''' Returns the GRN's number (pucslno), found by opening saved GRNs in view mode until one shows the invoice.</summary>
     Private Shared Function SaveGrn(ByVal invoice As String, Optional ByVal batches As String() = Nothing,
                                     Optional ByVal withFreight As Boolean = False, Optional ByVal grnDate As String = Nothing) As String
         batches = If(batches, {"PCM2612"})
-        Dim site As New GrnSite
-        site.Open()
-        Dim values As New Dictionary(Of String, String)
-        For Each pair In {"txtFtypeName=Direct", "txtFtypeCode=D", "txtFitemName=Paracetamol 500mg Tablet", "hidFitemName=PARACETAMOL 500MG TABLET",
-                          "txtFitemCode=PCM500", "hidFitemCode=IT001", "hidFItemAlias=PCM500", "txtUnit=Tab", "hidFPrate=12.5", "hidFMRP=20",
-                          "hidFOrgMRP=20", "hidFBatchRequired=Y", "hidFPurRateFor=P", "hidFMrpRateFor=P", "hidFStripQty=10", "hidFPackQty=10",
-                          "txtFtaxTypeName=GST 12%", "hidFtaxTypeName=GST 12%", "hidFtaxTypeCode=GST12", "hidFPurTaxPer=12", "hidFSaleTaxPer=12",
-                          "hidFMrpTaxPer=0", "hidFAlias=G12", "hidFFreeQtyTaxRequired=N", "hidFCGSTRatio=50", "hidFSGSTRatio=50", "hidFCessPer=0"}
-            values(ItemRow & pair.Split("="c)(0)) = pair.Split("="c)(1)
-        Next
-        values("hidSupplierCode") = "SU01" : values("txtSupplierName") = "MEDLINE DISTRIBUTORS"
-        values("hidSupplierGSTtin") = "32AABCM1234F1Z5" : values("txtInvoiceNo") = invoice
-        site.Post(ItemRow & "BTNaddBatch", values, image:=True)
-        For Each batchNo In batches
-            Dim row = site.Fields.Keys.First(Function(k) k.StartsWith("rptPOPUPGrnBatches$") AndAlso k.EndsWith("$txtFbatchNo")).Replace("txtFbatchNo", "")
-            Dim batch As New Dictionary(Of String, String)
-            For Each pair In {"txtFbatchNo=" & batchNo, "hidFBatchRequired=Y", "txtFexpDate=31/12/2028", "hidFqtyUnit=P", "txtFqty=10",
-                              "hidFfreeQtyUnit=P", "txtFfreeQty=0", "txtFrate=12.5", "txtFamount=125", "txtFCGSTrate=7.5", "txtFSGSTrate=7.5",
-                              "txtFtaxAmt=15", "hidFPurTaxPer=12", "hidFSaleTaxPer=12", "hidFMrpTaxPer=0", "hidFCGSTratio=50", "hidFSGSTratio=50",
-                              "hidFCGSTper=6", "hidFSGSTper=6", "hidFAlias=G12", "hidFFreeQtyTaxRequired=N", "txtForgMRP=20", "txtFmrp=20",
-                              "hidFMRPqtyUnit=P", "txtFcalculatedValue=140"}
-                batch(row & pair.Split("="c)(0)) = pair.Split("="c)(1)
-            Next
-            site.Post(row & "imgAdd", batch, image:=True)
-        Next
-        site.Post("BTNselectBatches")
-        site.Post(ItemRow & "imgAdd", image:=True)
+        Dim site = SaveHoldTests.NewGrn(invoice, batches)
         Dim total = 140 * batches.Length + If(withFreight, 10, 0)
         If withFreight Then
             Const Charge As String = "rptCommonCharges$ctl01$"
