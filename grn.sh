@@ -81,7 +81,7 @@ CONF
 tests() {
   start
   dotnet build tests/Tests.vbproj -c Release -nologo -v q -clp:ErrorsOnly
-  local runner; runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+  local runner; runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
   set +e
   mono "$runner" tests/bin/Release/net48/Tests.dll -noshadow -parallel none | tee "$RUN/tests.out"
   local rc=${PIPESTATUS[0]}
