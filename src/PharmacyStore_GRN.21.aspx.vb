@@ -47,14 +47,16 @@ Partial Public Class PharmacyStore_GRN
     End Function
 
     ''' <summary>
-    ''' Decimal places: hidAmtDecimal for rates, MRP and stock value; hidTotalDecimal for quantities, tax and
-    ''' totals; hidItemDecimal and hidGrnQtyDecimal for the client's quantity formats.
+    ''' Decimal places from the signed-in hospital's settings: hidAmtDecimal for rates, MRP and stock value;
+    ''' hidTotalDecimal for quantities, tax and totals; hidItemDecimal and hidGrnQtyDecimal for the client's
+    ''' quantity formats.
     ''' </summary>
     Private Sub GetDecimalInformationToHiddenFields()
-        hidAmtDecimal.Value = "2"
-        hidTotalDecimal.Value = "2"
-        hidItemDecimal.Value = "2"
-        hidGrnQtyDecimal.Value = "0"
+        Dim setdto As HospitalSettingsDto = New SettingsBLL().GetHospitalSettings()
+        hidAmtDecimal.Value = setdto.AmountDecimal.ToString
+        hidTotalDecimal.Value = setdto.TotalDecimal.ToString
+        hidItemDecimal.Value = setdto.ItemDecimal.ToString
+        hidGrnQtyDecimal.Value = setdto.GrnQtyDecimal.ToString
     End Sub
 
     ''' <summary>

@@ -157,6 +157,10 @@ Namespace Cylaza.Mediware.CAS.Domain
     Public Class HospitalSettingsDto
         Public Property TaxIncludedInStockValue As String
         Public Property CentralStore As Boolean
+        Public Property AmountDecimal As Integer
+        Public Property TotalDecimal As Integer
+        Public Property ItemDecimal As Integer
+        Public Property GrnQtyDecimal As Integer
     End Class
 
     Public Class StoreParameterDto

@@ -11,12 +11,17 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         ''' <summary>Settings of the signed-in hospital, Session("HoCode"); defaults when it is unknown.</summary>
         Public Function GetHospitalSettings() As HospitalSettingsDto
-            Dim settings As New HospitalSettingsDto With {.TaxIncludedInStockValue = "N", .CentralStore = False}
-            Dim rows As DataTable = DataStore.Query("SELECT TaxIncludedInStockValue, CentralStore FROM HOSPITAL WHERE MH_Code = @mh",
+            Dim settings As New HospitalSettingsDto With {.TaxIncludedInStockValue = "N", .CentralStore = False,
+                .AmountDecimal = 2, .TotalDecimal = 2, .ItemDecimal = 2, .GrnQtyDecimal = 0}
+            Dim rows As DataTable = DataStore.Query("SELECT TaxIncludedInStockValue, CentralStore, AmountDecimal, TotalDecimal, ItemDecimal, GrnQtyDecimal FROM HOSPITAL WHERE MH_Code = @mh",
                                                     "@mh", Trim(HttpContext.Current.Session("HoCode")))
             If rows.Rows.Count > 0 Then
                 settings.TaxIncludedInStockValue = CStr(rows.Rows(0)("TaxIncludedInStockValue"))
                 settings.CentralStore = CLng(rows.Rows(0)("CentralStore")) <> 0
+                settings.AmountDecimal = CInt(rows.Rows(0)("AmountDecimal"))
+                settings.TotalDecimal = CInt(rows.Rows(0)("TotalDecimal"))
+                settings.ItemDecimal = CInt(rows.Rows(0)("ItemDecimal"))
+                settings.GrnQtyDecimal = CInt(rows.Rows(0)("GrnQtyDecimal"))
             End If
             Return settings
         End Function

@@ -7,7 +7,11 @@ CREATE TABLE HOSPITAL (
     MH_Code                 TEXT PRIMARY KEY,
     MultiHospitalName       TEXT NOT NULL,
     TaxIncludedInStockValue TEXT NOT NULL DEFAULT 'N',
-    CentralStore            INTEGER NOT NULL DEFAULT 0
+    CentralStore            INTEGER NOT NULL DEFAULT 0,
+    AmountDecimal           INTEGER NOT NULL DEFAULT 2,  -- decimal places of rates, MRP and stock value
+    TotalDecimal            INTEGER NOT NULL DEFAULT 2,  -- of quantities, tax and totals
+    ItemDecimal             INTEGER NOT NULL DEFAULT 2,  -- of the item list's quantities
+    GrnQtyDecimal           INTEGER NOT NULL DEFAULT 0   -- of the GRN's quantities
 );
 
 -- Stores of a hospital with their GRN parameters.

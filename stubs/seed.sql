@@ -1,9 +1,9 @@
 -- Stand-in for the maker's data store (the real one is not available): sample data for the GRN page.
 -- Session user U01 "Store User" of hospital MH01 works in store ST01 (web.config).
 
-INSERT INTO HOSPITAL (MH_Code, MultiHospitalName, TaxIncludedInStockValue, CentralStore) VALUES
-    ('MH01', 'Main Hospital', 'N', 1),
-    ('MH02', 'City Branch Hospital', 'N', 0);
+INSERT INTO HOSPITAL (MH_Code, MultiHospitalName, TaxIncludedInStockValue, CentralStore, AmountDecimal, TotalDecimal, ItemDecimal, GrnQtyDecimal) VALUES
+    ('MH01', 'Main Hospital', 'N', 1, 2, 2, 2, 0),
+    ('MH02', 'City Branch Hospital', 'N', 0, 2, 2, 2, 0);
 
 INSERT INTO PSTPARAM (ST_CODE, ST_MHCODE, PSC_DESC, PSC_PURAPPROVALFORPOST, PSN_GRN_NETROUND, PSC_POAPPROVAL,
         PSN_CESSPER, PSC_GST, PSC_EXPBATCH, PSC_BARCODEPRINT, PSC_BARCODEQTY, PSN_ITEMEXPIRY, PSN_EXPIRYGRACE,
