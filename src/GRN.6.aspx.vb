@@ -348,9 +348,6 @@ Partial Class PharmacyStore_GRN
                 End If
             Next
 
-            ' Registered on every call, including when no row matched.
-            _genFun.RunScript(Me, "BatchinformationVisibility();", True)
-
             If From <> "EB" Then
                 _genFun.RunScript(Me, "BatchinformationVisibility();", True)
                 If hdnpopupbatchmode.Value = "B" Then
