@@ -19,12 +19,15 @@ Partial Class PharmacyStore_GRN
                 Dim dtEditDate As Date
                 If clsGenFunc.ConvertToDate(txtDate.Value, dtEditDate, "dd/MM/yyyy") = False Then
                     clsGenFunc.RunScript(Me, "ShowError('Error','Invalid Date');", False)
+                    BTNSave.Disabled = False
+                    Exit Sub
                 End If
                 Dim clsStoreBLL As New PharmacyStoreBLL()
                 Dim iMonthlyRecCount As Integer
                 iMonthlyRecCount = clsStoreBLL.CheckMonthlyProcessExists(Session("StoreCounter"), dtEditDate, "S")
                 If iMonthlyRecCount = 0 Then
                     clsGenFunc.RunScript(Me, "ShowError('Warning','Stock process already done. Cannot edit the GRN');", False)
+                    BTNSave.Disabled = False
                     Exit Sub
                 End If
 
@@ -402,7 +405,7 @@ Partial Class PharmacyStore_GRN
                     DetailsDto.PdnRate = Val(Trim(CType(rpt.Items(iCntBatch).FindControl("hidRate"), HtmlInputHidden).Value))
                     DetailsDto.PdnStVal = 0
 
-                    DetailsDto.PdnTaxAmount = Val(Trim(CType(rpt.Items(iCntBatch).FindControl("hidTaxAmt"), HtmlInputHidden).Value))
+                    If CType(rpt.Items(iCntBatch).FindControl("chkofferitem"), CheckBox).Checked = False Then DetailsDto.PdnTaxAmount = Val(Trim(CType(rpt.Items(iCntBatch).FindControl("hidTaxAmt"), HtmlInputHidden).Value))
 
                     dblCalTax = FormatNumber(DetailsDto.PdnTaxAmount, CType(hidTotalDecimal.Value, Integer), , , TriState.False)
 
