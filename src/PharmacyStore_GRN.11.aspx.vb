@@ -276,11 +276,10 @@ Partial Class PharmacyStore_GRN
                         mStrTempGrnStateGstId = ""
                     End If
                     ' Rows whose GRC_SLNO already appears in the comma list of on-screen document
-                    ' numbers are skipped, so a receipt loaded earlier is not loaded twice. The
-                    ' match is a text search of the whole list, not a compare per entry. A null
-                    ' GRC_SLNO gives an empty string, which Contains always matches, so such rows
-                    ' are always skipped.
-                    If mStrGrcSlnoList.Contains(mStrTempGrnStateGstId) Then
+                    ' numbers are skipped, so a receipt loaded earlier is not loaded twice. Each
+                    ' entry is matched whole, bounded by commas. A null GRC_SLNO gives an empty
+                    ' string, and such rows are always skipped.
+                    If mStrTempGrnStateGstId = "" OrElse ("," + mStrGrcSlnoList).Contains("," + mStrTempGrnStateGstId + ",") Then
                         Continue For
                     End If
                     If IsDBNull(ds.Rows(i).Item("GRC_SLNO")) = False Then
@@ -822,8 +821,12 @@ Partial Class PharmacyStore_GRN
                     ' The CGST share is CGSTper as a percentage of the batch tax rate, and SGST
                     ' takes the rest. Example: CGSTper 6 against MrpTaxPer 12 gives 50 and 50; an
                     ' IGST percent of 12 gives 100 and 0. With MrpTaxPer and PurTaxPer both zero,
-                    ' the Double division yields Infinity or NaN instead of throwing.
-                    mBatchList.CGSTratio = CType(Val(mBatchList.CGSTper) / mGstTaxPer * 100, String)
+                    ' the CGST share is 0 and SGST takes all of it.
+                    If mGstTaxPer > 0.0 Then
+                        mBatchList.CGSTratio = CType(Val(mBatchList.CGSTper) / mGstTaxPer * 100, String)
+                    Else
+                        mBatchList.CGSTratio = "0"
+                    End If
                     mBatchList.SGSTratio = CType(100 - CType(mBatchList.CGSTratio, Double), String)
 
                     ' The item's ratios, like TaxTypeCode and TaxTypeName above, end up as those
@@ -854,8 +857,10 @@ Partial Class PharmacyStore_GRN
 
                     ' mGrnItem is added on its first batch. Later batches of the same group reach
                     ' it through the shared mBatch_List reference, and this check keeps it from
-                    ' being added again. TaxAmount and TotalAmount are written only at the moment
-                    ' of adding, from the totals so far.
+                    ' being added again. TaxAmount and TotalAmount are rewritten on every batch,
+                    ' from the totals so far.
+                    mGrnItem.TaxAmount = FormatNumber(mBatchTotalTax, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
+                    mGrnItem.TotalAmount = FormatNumber(mBatchTotalAmount, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                     mGrnItemEmpty = True
                     For Each Tempgrnitem In mGrnList
                         If Tempgrnitem.DocNo = mGrnItem.DocNo Then
@@ -866,8 +871,6 @@ Partial Class PharmacyStore_GRN
                         End If
                     Next
                     If mGrnItemEmpty = True Then
-                        mGrnItem.TaxAmount = FormatNumber(mBatchTotalTax, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
-                        mGrnItem.TotalAmount = FormatNumber(mBatchTotalAmount, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         mGrnList.Add(mGrnItem)
 
                     End If

@@ -78,6 +78,8 @@ Public Class PurchaseOrderTests
                      String.Join(", ", {1, 2}.Select(Function(b) String.Join(" ", {"hidBatchNo", "hidExpDate", "hidQty"}.Select(Function(f) site.Value(batches & b & "$" & f))))))
         ' 3480 of goods and 174 tax.
         Assert.Equal("3654.00", Label(site, "LBLtotal"))
+        ' IT005's own total holds both of its batches (1260 + 1890).
+        Assert.Equal("3150.00", Label(site, "rptGrnItems_ctl01_lblTotalAmount_0"))
     End Sub
 
     ''' <summary>A new GRN for SU01 with the list of the button (purchase orders or temporary GRNs) opened.</summary>
