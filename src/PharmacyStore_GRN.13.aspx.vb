@@ -308,7 +308,12 @@ Partial Public Class PharmacyStore_GRN
                 ' items on non-amended lines only when at least one row matches. Otherwise it is
                 ' used as returned.
                 If dtPODetails.Select("IT_CODE in ('" & strItemcode.Replace("'", "''").Replace("~", "','") & "')").Count > 0 Then
-                    dtPODetails = dtPODetails.Select("IT_CODE in ('" & strItemcode.Replace("'", "''").Replace("~", "','") & "') and Amended='N'").CopyToDataTable
+                    Dim drNotAmended As DataRow() = dtPODetails.Select("IT_CODE in ('" & strItemcode.Replace("'", "''").Replace("~", "','") & "') and Amended='N'")
+                    If drNotAmended.Count > 0 Then
+                        dtPODetails = drNotAmended.CopyToDataTable
+                    Else
+                        dtPODetails = dtPODetails.Clone()
+                    End If
                 End If
 
             End If
@@ -426,6 +431,8 @@ Partial Public Class PharmacyStore_GRN
                         hidSupplierGSTtin.Value = "NotApplicableInEditMode" & "N" 'flag if supplier has gst details
                     End If
 
+                    Dim strPrevCGST As String = LBLvalueCGST.Text
+                    Dim strPrevSGST As String = LBLvalueSGST.Text
                     ' The first PO row decides whether the inter-state box is ticked. Later rows
                     ' leave it alone. The CGST and SGST labels keep adding each row's amounts onto
                     ' their current text.
@@ -443,7 +450,7 @@ Partial Public Class PharmacyStore_GRN
                                 ' label and the SGST label shows 0.00.
                                 LBLvalueCGST.Text = FormatNumber(Val(Trim(dtPODetails.Rows(IntItemCounter)("PON_IGSTAMT"))) + Val(Trim(LBLvalueCGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             Else
-                                LBLvalueCGST.Text = "0.00"
+                                LBLvalueCGST.Text = FormatNumber(Val(Trim(LBLvalueCGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             End If
 
                             LBLvalueSGST.Text = "0.00"
@@ -456,13 +463,13 @@ Partial Public Class PharmacyStore_GRN
                             If Not IsDBNull(dtPODetails.Rows(IntItemCounter)("PON_CGSTAMT")) Then
                                 LBLvalueCGST.Text = FormatNumber(Val(Trim(dtPODetails.Rows(IntItemCounter)("PON_CGSTAMT"))) + Val(Trim(LBLvalueCGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             Else
-                                LBLvalueCGST.Text = "0.00"
+                                LBLvalueCGST.Text = FormatNumber(Val(Trim(LBLvalueCGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             End If
 
                             If Not IsDBNull(dtPODetails.Rows(IntItemCounter)("PON_SGSTAMT")) Then
                                 LBLvalueSGST.Text = FormatNumber(Val(Trim(dtPODetails.Rows(IntItemCounter)("PON_SGSTAMT"))) + Val(Trim(LBLvalueSGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             Else
-                                LBLvalueSGST.Text = "0.00"
+                                LBLvalueSGST.Text = FormatNumber(Val(Trim(LBLvalueSGST.Text)), hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                             End If
                         End If
                     End If
@@ -505,7 +512,7 @@ Partial Public Class PharmacyStore_GRN
                         dtLastbatch = New PharmacyStoreBLL().GetLatestBachDetails(tempitCode, Trim(Web.HttpContext.Current.Session("StoreCounter")))
                         If dtLastbatch.Rows.Count > 0 Then
                             batchNew.BatchNo = Trim(dtLastbatch.Rows(0)("itc_batchno"))
-                            batchNew.ExpDate = _genFun.GetDateString(Trim(dtLastbatch.Rows(0)("itd_expdate")), "dd/MM/yyyy")
+                            batchNew.ExpDate = If(IsDBNull(dtLastbatch.Rows(0)("itd_expdate")), "", _genFun.GetDateString(Trim(dtLastbatch.Rows(0)("itd_expdate")), "dd/MM/yyyy"))
                         Else
                             batchNew.BatchNo = ""
                             batchNew.ExpDate = ""
@@ -720,7 +727,11 @@ Partial Public Class PharmacyStore_GRN
                     ' CGSTper 6 and MrpTaxPer 12 this gives 50, and SGST gets the other 50. When
                     ' IGST figures were kept above, CGSTper holds the IGST percent, so 12 over 12
                     ' gives 100 and SGST gets 0.
-                    batchNew.CGSTratio = Val(batchNew.CGSTper) / dblPercentage * 100.0
+                    If dblPercentage > 0 Then
+                        batchNew.CGSTratio = Val(batchNew.CGSTper) / dblPercentage * 100.0
+                    Else
+                        batchNew.CGSTratio = 0
+                    End If
 
                     batchNew.SGSTratio = 100.0 - batchNew.CGSTratio
                     newItem.CGSTRatio = batchNew.CGSTratio
@@ -801,6 +812,9 @@ Partial Public Class PharmacyStore_GRN
                         newItem.TaxAmount = FormatNumber(SumTaxAmt, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         newItem.TotalAmount = FormatNumber(SumTotalAmt, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         lstGrnItems.Add(newItem)
+                    Else
+                        LBLvalueCGST.Text = strPrevCGST
+                        LBLvalueSGST.Text = strPrevSGST
                     End If
                 Next
                 rptGrnItems.DataSource = lstGrnItems
