@@ -230,9 +230,10 @@ Partial Public Class PharmacyStore_GRN
                 hidManufacturerCode.Value = ""
             End If
 
-            ' An empty list is always loaded. Otherwise the held receipts are fetched again, and
-            ' the list is rebuilt only when the row count has changed.
-            If RptHeldGrns.Items.Count <= 0 Then
+            ' An empty list, or one shown for another manufacturer, is always loaded. Otherwise the
+            ' held receipts are fetched again, and the list is rebuilt only when the row count has
+            ' changed.
+            If RptHeldGrns.Items.Count <= 0 OrElse CStr(ViewState("HeldGRNManufacturer")) <> Trim(hidManufacturerCode.Value) Then
                 LoadHeldGRN()
             Else
                 Dim dtHeldGRNDB As New DataTable
@@ -250,8 +251,10 @@ Partial Public Class PharmacyStore_GRN
                     _genFun.RunScript(Me, "showOverLayDiv('BTNfrmHeldGRN');", True)
                 End If
             End If
+            ViewState("HeldGRNManufacturer") = Trim(hidManufacturerCode.Value)
         Catch ex As Exception
-            ' Errors here are only logged, and no message is shown to the user.
+            ' Errors here are logged and a message is shown to the user.
+            _genFun.RunScript(Me, "ShowError('Error','Failed to load held GRN');", True)
             objGenFun = New GenFunction
             objGenFun.AddToLogFile("Method : " & MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
