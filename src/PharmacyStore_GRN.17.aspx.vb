@@ -139,19 +139,19 @@ Partial Public Class PharmacyStore_GRN
                     End If
 
                     If purType = "B" Then
-                        Qty = dtSavedData.Rows(i)("PDN_QTY") * purPack * purStrip
+                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY")) * purPack * purStrip
                     ElseIf purType = "P" Then
-                        Qty = dtSavedData.Rows(i)("PDN_QTY") * purStrip
+                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY")) * purStrip
                     Else
-                        Qty = dtSavedData.Rows(i)("PDN_QTY")
+                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY"))
                     End If
 
                     If freType = "B" Then
-                        Free = dtSavedData.Rows(i)("PDN_FREE") * purPack * purStrip
+                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE")) * purPack * purStrip
                     ElseIf freType = "P" Then
-                        Free = dtSavedData.Rows(i)("PDN_FREE") * purStrip
+                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE")) * purStrip
                     Else
-                        Free = dtSavedData.Rows(i)("PDN_FREE")
+                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE"))
                     End If
                     PurTotalQty = Qty + Free
 
@@ -256,7 +256,7 @@ Partial Public Class PharmacyStore_GRN
 
                 For i As Int32 = 0 To .Items.Count - 1
 
-                    If atleastoneitemselected = False Then
+                    If atleastoneitemselected = False AndAlso Val(Trim(CType(.Items(i).FindControl("txtqty"), HtmlInputText).Value)) >= 1 Then
                         atleastoneitemselected = True
                     End If
 
@@ -361,11 +361,13 @@ Partial Public Class PharmacyStore_GRN
 
             If Not IsDBNull(dt.Rows(0)("itn_pack")) Then
                 Pack = CInt(CDbl(dt.Rows(0)("itn_pack")))
+                If Pack = 0 Then Pack = 1
             Else
                 Pack = 1
             End If
             If Not IsDBNull(dt.Rows(0)("itn_strip")) Then
                 Strip = CInt(CDbl(dt.Rows(0)("itn_strip")))
+                If Strip = 0 Then Strip = 1
             Else
                 Strip = 1
             End If
@@ -374,6 +376,8 @@ Partial Public Class PharmacyStore_GRN
             Strip = 1
         End If
 
+
+        If _Qty = 0 Then Return "N"
 
         Select Case _PurType
             Case "B"

@@ -169,7 +169,7 @@ Public Class SavedGrnTests
 
         Dim print As New Dictionary(Of String, String) From {{"btnBarCodePrint", "Print"}, {"RptBarcode$ctl01$txtqty", "0"}, {"RptBarcode$ctl02$txtqty", "0"}}
         site.Post("", print)
-        Shows(site, "ShowError('Info','Unable to generate printing list ')")
+        Shows(site, "ShowError('Info','No data selected to print ')")
         print("RptBarcode$ctl01$txtqty") = "2"
         site.Post("", print)
         Dim reserved = Regex.Match(site.Html, "ActivateBarcodePrint\('(\d+)'\);")
