@@ -243,9 +243,9 @@ Partial Public Class PharmacyStore_GRN
                         With rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0)
                             If dtf.Rows.Count > 0 Then
                                 CType(.FindControl("hidFbatchNo"), HtmlInputHidden).Value = Trim(dtf.Rows(0).Item("itc_batchno"))
-                                CType(.FindControl("hidFexpDate"), HtmlInputHidden).Value = Trim(dtf.Rows(0).Item("itd_expdate"))
+                                CType(.FindControl("hidFexpDate"), HtmlInputHidden).Value = If(IsDBNull(dtf.Rows(0).Item("itd_expdate")), "", Trim(dtf.Rows(0).Item("itd_expdate")))
                                 CType(.FindControl("txtFbatchNo"), HtmlInputText).Value = Trim(dtf.Rows(0).Item("itc_batchno"))
-                                If Not IsDBNull(Trim(dtf.Rows(0).Item("itd_expdate"))) Then
+                                If Not IsDBNull(dtf.Rows(0).Item("itd_expdate")) Then
                                     Dim gf As New GenFunction
                                     ' The expiry is shown as dd/MM/yyyy. The hidden field keeps
                                     ' the value as returned.
@@ -364,7 +364,7 @@ Partial Public Class PharmacyStore_GRN
                             Dim itemRoundDisapllyAmt As String = Trim(CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFitemCode"), HtmlInputHidden).Value) & "-"
                             itemRoundDisapllyAmt = itemRoundDisapllyAmt & CType(itemRow.FindControl("hidBatchNo"), HtmlInputHidden).Value
                             If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
-                                If hdnSavedBatches.Value.Contains(itemRoundDisapllyAmt) Then
+                                If ContainsSavedKey(hdnSavedBatches.Value, itemRoundDisapllyAmt) Then
                                     CType(itemRow.FindControl("imgDelete"), ImageButton).Style.Add("display", "none")
                                     CType(itemRow.FindControl("chkofferitem"), CheckBox).Enabled = False
                                 Else
@@ -397,9 +397,9 @@ Partial Public Class PharmacyStore_GRN
                     With rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0)
                         If dtf.Rows.Count > 0 Then
                             CType(.FindControl("hidFbatchNo"), HtmlInputHidden).Value = Trim(dtf.Rows(0).Item("itc_batchno"))
-                            CType(.FindControl("hidFexpDate"), HtmlInputHidden).Value = Trim(dtf.Rows(0).Item("itd_expdate"))
+                            CType(.FindControl("hidFexpDate"), HtmlInputHidden).Value = If(IsDBNull(dtf.Rows(0).Item("itd_expdate")), "", Trim(dtf.Rows(0).Item("itd_expdate")))
                             CType(.FindControl("txtFbatchNo"), HtmlInputText).Value = Trim(dtf.Rows(0).Item("itc_batchno"))
-                            If Not IsDBNull(Trim(dtf.Rows(0).Item("itd_expdate"))) Then
+                            If Not IsDBNull(dtf.Rows(0).Item("itd_expdate")) Then
                                 CType(.FindControl("txtFexpDate"), HtmlInputText).Value = _genFun.GetDateString(dtf.Rows(0).Item("itd_expdate"), "dd/MM/yyyy")
                             End If
                         End If
@@ -459,8 +459,8 @@ Partial Public Class PharmacyStore_GRN
                     If Val(txtEachDisPer.Value) > 0 Then
                         CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("txtFdisPer"), HtmlInputText).Value = FormatNumber(Val(txtEachDisPer.Value), 2, , , TriState.False)
                         CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("hidFdisPer"), HtmlInputHidden).Value = FormatNumber(Val(txtEachDisPer.Value), 2, , , TriState.False)
-                        CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("txtFdisAmt"), HtmlInputText).Value = FormatNumber(0, CInt(hidTotalDecimal.Value), TriState.False, TriState.False, TriState.False)
-                        CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("hidFdisAmt"), HtmlInputHidden).Value = FormatNumber(0, CInt(hidTotalDecimal.Value), TriState.False, TriState.False, TriState.False)
+                        CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("txtFdisAmt"), HtmlInputText).Value = FormatNumber(0, CInt(hidTotalDecimal.Value), TriState.True, TriState.False, TriState.False)
+                        CType(rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0).FindControl("hidFdisAmt"), HtmlInputHidden).Value = FormatNumber(0, CInt(hidTotalDecimal.Value), TriState.True, TriState.False, TriState.False)
                     End If
                     For ctr As Integer = 0 To rptPOPUPGrnBatches.Items.Count - 1
                         CType(rptPOPUPGrnBatches.Items(ctr).FindControl("txtdisPer"), HtmlInputText).Attributes.Add("disabled", "disabled")
@@ -498,4 +498,9 @@ Partial Public Class PharmacyStore_GRN
             gn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
+
+    ''' <summary>Whether key is a whole entry of the ", "-separated list of saved "itemcode-batchno" keys.</summary>
+    Private Function ContainsSavedKey(ByVal saved As String, ByVal key As String) As Boolean
+        Return (", " & saved).Contains(", " & key & ", ")
+    End Function
 End Class
