@@ -57,11 +57,11 @@ Partial Class PharmacyStore_GRN
                     ttxtbatch = DirectCast(.Items(y).FindControl("txtbatch"), HtmlInputText)
 
                     If thdnbatch.Value <> ttxtbatch.Value Then
-                        ' Single quotes are doubled only when the typed batch number differs from
-                        ' the hidden copy. The stored BatchNo therefore holds the doubled form.
+                        ' The typed batch number is copied as is when it differs from the
+                        ' hidden copy, so the stored BatchNo matches the text as typed.
                         ' The duplicate-batch check below compares against the footer text as
                         ' typed.
-                        thdnbatch.Value = ttxtbatch.Value.Replace("'", "''")
+                        thdnbatch.Value = ttxtbatch.Value
                     End If
 
                     Dim thiddepdate As HtmlInputHidden
@@ -594,8 +594,12 @@ Partial Class PharmacyStore_GRN
                     OBJBatch.Slno = rownos
                     OBJBatch.IsBSaved = False
                     OBJBatch.QtyEdit = False
-                    ' Generated names restart at Batch-1 on every call; they do not follow rownos.
-                    OBJBatch.BatchNo = "Batch" + "-" + CStr(x + 1)
+                    ' Generated names start at Batch-1 and skip any name already in the list.
+                    Dim intBatchSeq As Integer = x + 1
+                    Do While lstBatch.Exists(Function(b) b.BatchNo = "Batch" + "-" + CStr(intBatchSeq))
+                        intBatchSeq = intBatchSeq + 1
+                    Loop
+                    OBJBatch.BatchNo = "Batch" + "-" + CStr(intBatchSeq)
 
                     OBJBatch.PoQtyUnit = DirectCast(rptGrnBatch2ndLoopControl.FindControl("HidFTempPoQtyUnit"), HtmlInputHidden).Value
                     If DirectCast(rptGrnBatch2ndLoopControl.FindControl("hidFTempPOQty"), HtmlInputHidden).Value.Trim.Length > 0 Then
@@ -1037,12 +1041,12 @@ Partial Class PharmacyStore_GRN
             'START 12_06_2019 MR-1487 IN ORDER TO AVOID THE REMOVAL OF OFFER ITEM 
             If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
                 ' Outside a held purchase, a batch already saved for this item cannot be deleted,
-                ' and its offer flag cannot be changed. Saved batches are found by an
-                ' "itemcode-batchno" substring test on hdnSavedBatches. The rule is applied after
+                ' and its offer flag cannot be changed. Saved batches are found by their
+                ' "itemcode-batchno" key, a whole entry of hdnSavedBatches. The rule is applied after
                 ' the type rule above, so a hidden delete button stays hidden.
                 For Each ORepeatBatchcitem As RepeaterItem In rptPOPUPGrnBatches.Items
                     Dim strItemNBatchNo As String = Trim(CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFitemCode"), HtmlInputHidden).Value) & "-" & CType(ORepeatBatchcitem.FindControl("hidBatchNo"), HtmlInputHidden).Value
-                    If hdnSavedBatches.Value.Contains(strItemNBatchNo) Then
+                    If ContainsSavedKey(hdnSavedBatches.Value, strItemNBatchNo) Then
                         CType(ORepeatBatchcitem.FindControl("imgDelete"), ImageButton).Style.Add("display", "none")
                         CType(ORepeatBatchcitem.FindControl("chkofferitem"), CheckBox).Enabled = False
                     Else
@@ -1070,11 +1074,11 @@ Partial Class PharmacyStore_GRN
                     ' The hidden and visible batch fields are set together so that both hold the
                     ' same value.
                     CType(rptGrnBatchControl.FindControl("hidFbatchNo"), HtmlInputHidden).Value = Trim(CType(dtLatestBatchDetails.Rows(0)("itc_batchno"), String))
-                    CType(rptGrnBatchControl.FindControl("hidFexpDate"), HtmlInputHidden).Value = Trim(CType(dtLatestBatchDetails.Rows(0)("itd_expdate"), String))
+                    CType(rptGrnBatchControl.FindControl("hidFexpDate"), HtmlInputHidden).Value = If(IsDBNull(dtLatestBatchDetails.Rows(0)("itd_expdate")), "", Trim(CType(dtLatestBatchDetails.Rows(0)("itd_expdate"), String)))
 
                     CType(rptGrnBatchControl.FindControl("txtFbatchNo"), HtmlInputText).Value = Trim(CType(dtLatestBatchDetails.Rows(0)("itc_batchno"), String))
 
-                    If Not IsDBNull(Trim(CType(dtLatestBatchDetails.Rows(0)("itd_expdate"), String))) Then
+                    If Not IsDBNull(dtLatestBatchDetails.Rows(0)("itd_expdate")) Then
                         CType(rptGrnBatchControl.FindControl("txtFexpDate"), HtmlInputText).Value = New GenFunction().GetDateString(CDate(dtLatestBatchDetails.Rows(0)("itd_expdate")), "dd/MM/yyyy")
 
                     End If
