@@ -207,9 +207,7 @@ Partial Class PharmacyStore_GRN
                     For Each row As DataRow In dt.Rows
                         sResults.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:SelectOutlet('" & JsArg(row("OUC_DESC").ToString()) & "','" & JsArg(row("OU_CODE")) & "','" & JsArg(row("OUC_STOCK").ToString().Trim()) & "');"">" & HighlightText(row("OUC_DESC").ToString(), .Item("sFilter"), .Item("sFilter")) & "</a></li>")
                     Next
-                    If (dt.Rows.Count > 0) Then
-                        sResults.AppendLine("</Ul>")
-                    End If
+                    sResults.AppendLine("</Ul>")
                 ElseIf .Item("Type") = "Store" Then
                     Dim objPharmacyStoreBLL As New PharmacyStoreBLL
                     Dim dtStore As New DataTable
