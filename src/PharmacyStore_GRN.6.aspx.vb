@@ -1283,13 +1283,11 @@ Partial Public Class PharmacyStore_GRN
                         For Each item As RepeaterItem In rptDisplayEnteredBatch.Items
 
                             If CType(item.FindControl("hdnmedstock"), HtmlInputHidden).Value <> "" Then
-                                ' iQty and iFreeQty are Integer in this loop, so Val's Double
-                                ' result is rounded to a whole number on assignment (2.5 becomes
-                                ' 2, 3.5 becomes 4) before the stock comparison. The popup loop
-                                ' above and the grid loop below keep Doubles.
-                                Dim iQty As Integer = Val(CType(item.FindControl("hidQty"), HtmlInputHidden).Value)
+                                ' iQty and iFreeQty are kept as Doubles here, as in the popup loop
+                                ' above and the grid loop below.
+                                Dim iQty As Double = Val(CType(item.FindControl("hidQty"), HtmlInputHidden).Value)
                                 Dim iQtyUnit As String = Trim(CType(item.FindControl("hidQtyUnit"), HtmlInputHidden).Value)
-                                Dim iFreeQty As Integer = Val(CType(item.FindControl("hidFreeQty"), HtmlInputHidden).Value)
+                                Dim iFreeQty As Double = Val(CType(item.FindControl("hidFreeQty"), HtmlInputHidden).Value)
                                 Dim iFreeQtyUnit As String = Trim(CType(item.FindControl("hidFreeQtyUnit"), HtmlInputHidden).Value)
                                 Dim mStrip As Integer = 1
 
