@@ -118,11 +118,11 @@ Partial Class PharmacyStore_GRN
 
                 dtempFQty = Val(CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoFreeQty"), HtmlInputHidden).Value.Trim)
                 Dim itempFQty As Integer = 0
-                If CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoQtyUnit"), HtmlInputHidden).Value = "B" Then
+                If CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoFreeQtyUnit"), HtmlInputHidden).Value = "B" Then
                     If dtempFQty Mod (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value) = 0 Then
                         dtempFQty = dtempFQty / (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value)
                     End If
-                ElseIf CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoQtyUnit"), HtmlInputHidden).Value = "P" Then
+                ElseIf CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoFreeQtyUnit"), HtmlInputHidden).Value = "P" Then
                     If dtempFQty Mod (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value) = 0 Then
                         dtempFQty = dtempFQty / (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value)
                     End If
@@ -267,7 +267,7 @@ Partial Class PharmacyStore_GRN
             End If
 
             If CType(rptPOPUPGrnBatches.Items(j).FindControl("hidBatchNo"), HtmlInputHidden).Value <> CType(rptPOPUPGrnBatches.Items(j).FindControl("txtbatch"), HtmlInputText).Value Then
-                CType(rptPOPUPGrnBatches.Items(j).FindControl("hidBatchNo"), HtmlInputHidden).Value = CType(rptPOPUPGrnBatches.Items(j).FindControl("txtbatch"), HtmlInputText).Value.Replace("'", "''")
+                CType(rptPOPUPGrnBatches.Items(j).FindControl("hidBatchNo"), HtmlInputHidden).Value = CType(rptPOPUPGrnBatches.Items(j).FindControl("txtbatch"), HtmlInputText).Value
             End If
             If CType(rptPOPUPGrnBatches.Items(j).FindControl("hidExpDate"), HtmlInputHidden).Value <> CType(rptPOPUPGrnBatches.Items(j).FindControl("txtexpdate"), HtmlInputText).Value Then
                 CType(rptPOPUPGrnBatches.Items(j).FindControl("hidExpDate"), HtmlInputHidden).Value = CType(rptPOPUPGrnBatches.Items(j).FindControl("txtexpdate"), HtmlInputText).Value
@@ -459,6 +459,7 @@ Partial Class PharmacyStore_GRN
 
 
         BatchList = New List(Of BatchListWithOtherCharges)
+        i = 0
         For b As Integer = 0 To rptPOPUPGrnBatches.Items.Count - 1
             Dim BatchRow1 As BatchListWithOtherCharges = New BatchListWithOtherCharges
             i = i + 1
