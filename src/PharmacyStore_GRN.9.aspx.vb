@@ -59,10 +59,12 @@ Partial Public Class PharmacyStore_GRN
             ' The jump skips every batch of an item marked as removed.
             If hidRemoved = "True" Then GoTo NextRecord
             For ii = 0 To subRepItems.Items.Count - 1
+                ' A non-zero hidDiscAmt is the batch value after discount and stands in for
+                ' hidCalculatedValue, as on save.
                 If Val(Trim(CType(subRepItems.Items(ii).FindControl("hidDiscAmt"), HtmlInputHidden).Value)) = 0 Then
                     DtotDiscount = DtotDiscount + Val(Trim(CType(subRepItems.Items(ii).FindControl("hidCalculatedValue"), HtmlInputHidden).Value)) - Val(Trim(CType(subRepItems.Items(ii).FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value))
                 Else
-                    DtotDiscount = DtotDiscount - Val(Trim(CType(subRepItems.Items(ii).FindControl("hidDiscAmt"), HtmlInputHidden).Value))
+                    DtotDiscount = DtotDiscount + Val(Trim(CType(subRepItems.Items(ii).FindControl("hidDiscAmt"), HtmlInputHidden).Value)) - Val(Trim(CType(subRepItems.Items(ii).FindControl("hidOtherChargesCalculated"), HtmlInputHidden).Value))
                 End If
                 ' The tax of offer-item batches is left out of the tax total.
                 If CType(subRepItems.Items(ii).FindControl("chkofferitem"), CheckBox).Checked = False Then
@@ -250,7 +252,7 @@ NextRecord:
                         hdnOtherChargesForItemMode.Value = ""
                         dr = dt.Select("Slno='" & CType(ctlF.FindControl("hidFitemSlno"), HtmlInputHidden).Value & "'").FirstOrDefault
                     Else
-                        If (dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value & "'").Count = 0) Then
+                        If (dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value.Replace("'", "''") & "'").Count = 0) Then
                             dr = dt.NewRow
                             slno = slno + 1
                             dr.Item("Slno") = slno
@@ -273,7 +275,7 @@ NextRecord:
                     ' This only adds a new, detached row. In edit mode dr is already in the table
                     ' and now carries this name, so the count is not 0 and the row is not added
                     ' again.
-                    If dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value & "'").Count = 0 Then
+                    If dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value.Replace("'", "''") & "'").Count = 0 Then
                         dt.Rows.Add(dr)
                     End If
                     dt.AcceptChanges()
@@ -327,7 +329,7 @@ NextRecord:
                     For i = 0 To rptCommonCharges.Items.Count - 1
                         If (e.CommandArgument = CType(rptCommonCharges.Items(i).FindControl("hidSlno"), HtmlInputHidden).Value) Then
                             Dim ctlF As Control = rptCommonCharges.Controls(rptCommonCharges.Controls.Count - 1).Controls(0)
-                            If (dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value & "'").Count = 0) Then
+                            If (dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value.Replace("'", "''") & "'").Count = 0) Then
                                 CType(ctlF.FindControl("hidFChargesCode"), HtmlInputHidden).Value = CType(rptCommonCharges.Items(i).FindControl("hidChargesCode"), HtmlInputHidden).Value
                                 CType(ctlF.FindControl("hidFChargesName"), HtmlInputHidden).Value = CType(rptCommonCharges.Items(i).FindControl("hidChargesName"), HtmlInputHidden).Value
                                 CType(ctlF.FindControl("txtFCommonChargesName"), HtmlInputText).Value = CType(rptCommonCharges.Items(i).FindControl("hidChargesName"), HtmlInputHidden).Value
