@@ -133,6 +133,8 @@ Partial Public Class PharmacyStore_GRN
 
             Return stringDetails.ToString
         Catch ex As Exception
+            Dim objGenFun As New GenFunction
+            objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return ""
         Finally
         End Try
