@@ -710,8 +710,14 @@ Partial Class PharmacyStore_GRN
                                         If Not IsDBNull(GRNmaster.Rows(grncnt)("PDC_DOCNO")) Then
                                             ' When PDC_DOCNO is null, dtPoBal stays an empty
                                             ' table, and the balance block below is skipped. Only
-                                            ' row 0 of the lookup result is read.
+                                            ' the lookup line for this item is read; when none
+                                            ' matches, the block below is skipped as well.
                                             dtPoBal = mPharmacyStoreBLL.GetSelectPOdetails(Trim(GRNmaster.Rows(grncnt)("PDC_DOCNO")), "S")
+                                            If dtPoBal.Select("[IT_CODE]='" & GrnitemRow.ItemCode & "'").Count > 0 Then
+                                                dtPoBal = dtPoBal.Select("[IT_CODE]='" & GrnitemRow.ItemCode & "'").CopyToDataTable
+                                            Else
+                                                dtPoBal.Clear()
+                                            End If
                                         End If
 
                                         If dtPoBal.Rows.Count > 0 Then
@@ -797,13 +803,14 @@ Partial Class PharmacyStore_GRN
                                 BL.QtyUnit = ""
                             End If
                             ' tmpqty is overwritten here with this row's received quantity. If
-                            ' PDN_QTY is null, tmpqty keeps the value the G or P branch left (a
-                            ' balance), and that value feeds CalculatedValue.
+                            ' PDN_QTY is null, tmpqty is set to 0, and that value feeds
+                            ' CalculatedValue.
                             If Not IsDBNull(GRNmaster.Rows(grncnt)("PDN_QTY")) Then
                                 BL.Qty = Trim(GRNmaster.Rows(grncnt)("PDN_QTY"))
                                 tmpqty = GRNmaster.Rows(grncnt)("PDN_QTY")
                             Else
                                 BL.Qty = ""
+                                tmpqty = 0
                             End If
                             If Not IsDBNull(GRNmaster.Rows(grncnt)("ITC_FRETYPE")) Then
                                 BL.FreeQtyUnit = Trim(GRNmaster.Rows(grncnt)("ITC_FRETYPE"))
@@ -914,11 +921,15 @@ Partial Class PharmacyStore_GRN
                             End If
 
                             ' The split ratio is the component percent over the total tax percent
-                            ' × 100. For example, CGST 6 over 12 gives 50. A zero TaxPer gives NaN
-                            ' or Infinity instead of an exception. The item keeps the ratio of its
-                            ' last batch.
-                            BL.CGSTratio = (Val(BL.CGSTper) / TaxPer * 100)
-                            BL.SGSTratio = (Val(BL.SGSTper) / TaxPer * 100)
+                            ' × 100. For example, CGST 6 over 12 gives 50. A zero TaxPer gives
+                            ' ratios of 0. The item keeps the ratio of its last batch.
+                            If TaxPer <> 0 Then
+                                BL.CGSTratio = (Val(BL.CGSTper) / TaxPer * 100)
+                                BL.SGSTratio = (Val(BL.SGSTper) / TaxPer * 100)
+                            Else
+                                BL.CGSTratio = 0
+                                BL.SGSTratio = 0
+                            End If
                             GrnitemRow.CGSTRatio = BL.CGSTratio
                             GrnitemRow.SGSTRatio = BL.SGSTratio
 
