@@ -540,17 +540,17 @@ Partial Class PharmacyStore_GRN
                                                     Batches.ActualFreeQty = ""
                                                 End If
 
-                                                Dim actqty As Integer = 0
+                                                Dim actqty As Double = 0
                                                 If Not IsDBNull(grnfildata.Rows(0)("grn_actqty")) Then
                                                     actqty = Trim(grnfildata.Rows(0)("grn_actqty"))
                                                 End If
 
-                                                Dim mrkqty As Integer = 0
+                                                Dim mrkqty As Double = 0
                                                 If Not IsDBNull(grnfildata.Rows(0)("grn_mrkqty")) Then
                                                     mrkqty = Trim(grnfildata.Rows(0)("grn_mrkqty"))
                                                 End If
 
-                                                Dim pdnqty As Integer = 0
+                                                Dim pdnqty As Double = 0
                                                 If Not IsDBNull(detaildttbl.Rows(indx)("PDN_QTY")) Then
                                                     pdnqty = detaildttbl.Rows(indx)("PDN_QTY")
                                                 End If
@@ -558,22 +558,22 @@ Partial Class PharmacyStore_GRN
                                                 ' PoQty is the temp GRN's unmarked balance plus this
                                                 ' row's own quantity. For example, actual 100,
                                                 ' marked 60 and this row 20 gives 60. These locals
-                                                ' are Integer, so fractional text quantities are
-                                                ' rounded to whole numbers.
+                                                ' are Double, so fractional text quantities are
+                                                ' kept as they are.
                                                 pourqty = actqty - mrkqty + pdnqty
                                                 Batches.PoQty = pourqty
 
-                                                Dim actfreeqty As Integer = 0
+                                                Dim actfreeqty As Double = 0
                                                 If Not IsDBNull(grnfildata.Rows(0)("grn_actfree")) Then
                                                     actfreeqty = Trim(grnfildata.Rows(0)("grn_actfree"))
                                                 End If
 
-                                                Dim frmrkqty As Integer = 0
+                                                Dim frmrkqty As Double = 0
                                                 If Not IsDBNull(grnfildata.Rows(0)("grn_mrkfree")) Then
                                                     frmrkqty = Trim(grnfildata.Rows(0)("grn_mrkfree"))
                                                 End If
 
-                                                Dim frpdnqty As Integer = 0
+                                                Dim frpdnqty As Double = 0
                                                 If Not IsDBNull(detaildttbl.Rows(indx)("PDN_FREE")) Then
                                                     frpdnqty = detaildttbl.Rows(indx)("PDN_FREE")
                                                 End If
@@ -586,8 +586,11 @@ Partial Class PharmacyStore_GRN
 
                                         Dim POdttbl As DataTable
                                         ' Every PO value below is read from row 0 of the PO
-                                        ' result.
+                                        ' result, narrowed to this item's rows when it has any.
                                         POdttbl = New PharmacyStoreBLL().GetSelectPOdetails(Trim(detaildttbl.Rows(indx)("PDC_DOCNO")), "S")
+                                        If POdttbl.Select("[IT_CODE]='" + Trim(detaildttbl.Rows(indx)("IT_CODE")) + "'").Count > 0 Then
+                                            POdttbl = POdttbl.Select("[IT_CODE]='" + Trim(detaildttbl.Rows(indx)("IT_CODE")) + "'").CopyToDataTable
+                                        End If
                                         If POdttbl.Rows.Count > 0 Then
                                             If Not IsDBNull(POdttbl.Rows(0)("ITC_PURTYPE")) Then
                                                 Batches.PoQtyUnit = Trim(POdttbl.Rows(0)("ITC_PURTYPE"))
@@ -751,10 +754,14 @@ Partial Class PharmacyStore_GRN
                                 TAXPER = Val(Batches.PurTaxPer)
                             End If
                             ' Each ratio is that tax's percentage as a share of the item's tax.
-                            ' For example, CGST 6 of 12 gives 50. Val returns Double, so a zero
-                            ' TAXPER gives Infinity or NaN here instead of an exception.
-                            Batches.CGSTratio = (Val(Batches.CGSTper) / TAXPER) * 100
-                            Batches.SGSTratio = (Val(Batches.SGSTper) / TAXPER) * 100
+                            ' For example, CGST 6 of 12 gives 50. A zero TAXPER gives ratios of 0.
+                            If TAXPER <> 0 Then
+                                Batches.CGSTratio = (Val(Batches.CGSTper) / TAXPER) * 100
+                                Batches.SGSTratio = (Val(Batches.SGSTper) / TAXPER) * 100
+                            Else
+                                Batches.CGSTratio = 0
+                                Batches.SGSTratio = 0
+                            End If
                             ' The item's ratios are overwritten by each of its batches, so the
                             ' item keeps the values of its last batch.
                             GrnItems.CGSTRatio = Batches.CGSTratio
