@@ -193,7 +193,7 @@ Partial Public Class PharmacyStore_GRN
                         If CType(.Items(ii).FindControl("hidDisAmt"), HtmlInputHidden).Value.Trim.Length > 0 Then
                             rBInfo.DisAmt = FormatNumber(CType(.Items(ii).FindControl("hidDisAmt"), HtmlInputHidden).Value, CType(hidTotalDecimal.Value, Integer), TriState.UseDefault, TriState.UseDefault, TriState.False)
                         Else
-                            rBInfo.DisAmt = FormatNumber(0, 2, TriState.UseDefault, TriState.UseDefault, TriState.False)
+                            rBInfo.DisAmt = FormatNumber(0, CType(hidTotalDecimal.Value, Integer), TriState.UseDefault, TriState.UseDefault, TriState.False)
                         End If
 
                         If CType(.Items(ii).FindControl("hidOrgMRP"), HtmlInputHidden).Value.Trim.Length > 0 Then
