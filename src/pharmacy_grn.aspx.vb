@@ -35,10 +35,9 @@ Partial Class PharmacyStore_GRN
             ' fields only.
             For i = 0 To rptPOPUPGrnBatches.Items.Count - 1
                 If (CType(rptPOPUPGrnBatches.Items(i).FindControl("hidBatchNo"), System.Web.UI.HtmlControls.HtmlInputHidden)).Value <> CType(rptPOPUPGrnBatches.Items(i).FindControl("txtbatch"), System.Web.UI.HtmlControls.HtmlInputText).Value Then
-                    ' Single quotes are doubled on the way into hidBatchNo. A batch number
-                    ' containing a quote is therefore carried in that escaped form in the list, in
-                    ' the duplicate comparison and in the saved-batch key.
-                    CType(rptPOPUPGrnBatches.Items(i).FindControl("hidBatchNo"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = CType(rptPOPUPGrnBatches.Items(i).FindControl("txtbatch"), System.Web.UI.HtmlControls.HtmlInputText).Value.Replace("'", "''")
+                    ' The typed batch number is copied as is, so the list, the duplicate
+                    ' comparison and the saved-batch key see the text as typed.
+                    CType(rptPOPUPGrnBatches.Items(i).FindControl("hidBatchNo"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = CType(rptPOPUPGrnBatches.Items(i).FindControl("txtbatch"), System.Web.UI.HtmlControls.HtmlInputText).Value
                 End If
 
                 If (CType(rptPOPUPGrnBatches.Items(i).FindControl("hidExpDate"), System.Web.UI.HtmlControls.HtmlInputHidden)).Value <> CType(rptPOPUPGrnBatches.Items(i).FindControl("txtexpdate"), System.Web.UI.HtmlControls.HtmlInputText).Value Then
@@ -997,7 +996,7 @@ Partial Class PharmacyStore_GRN
                         End With
                         ' Saved-batch locking applies only when hdnHeldPucSlNo is blank or not
                         ' positive. The key is the item code, a hyphen and the batch number: item
-                        ' "IT01" with batch "B7" gives "IT01-B7", searched for as a substring of
+                        ' "IT01" with batch "B7" gives "IT01-B7", searched for as a whole entry of
                         ' hdnSavedBatches. A found batch loses its delete image and offer
                         ' checkbox.
                         If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
@@ -1005,7 +1004,7 @@ Partial Class PharmacyStore_GRN
                                 Dim batchdeleteidentifierstring As String = ""
                                 batchdeleteidentifierstring = Trim(CType(rptGrnItems.Controls((rptGrnItems.Controls.Count - 1)).Controls(0).FindControl("hidFitemCode"), System.Web.UI.HtmlControls.HtmlInputHidden).Value) & "-"
                                 batchdeleteidentifierstring = batchdeleteidentifierstring & CType(batchRow.FindControl("hidBatchNo"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
-                                If hdnSavedBatches.Value.Contains(batchdeleteidentifierstring) Then
+                                If ContainsSavedKey(hdnSavedBatches.Value, batchdeleteidentifierstring) Then
                                     CType(batchRow.FindControl("imgDelete"), System.Web.UI.WebControls.ImageButton).Style.Add("display", "none")
                                     CType(batchRow.FindControl("chkofferitem"), System.Web.UI.WebControls.CheckBox).Enabled = False
                                 Else
@@ -1030,9 +1029,9 @@ Partial Class PharmacyStore_GRN
                             ' With no stored batch the entry row is left as it was.
                             If dtBatch.Rows.Count > 0 Then
                                 CType(rowExpBatch.FindControl("hidFbatchNo"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = Trim(dtBatch.Rows(0).Item("itc_batchno"))
-                                CType(rowExpBatch.FindControl("hidFexpDate"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = Trim(dtBatch.Rows(0).Item("itd_expdate"))
+                                CType(rowExpBatch.FindControl("hidFexpDate"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = Trim(dtBatch.Rows(0).Item("itd_expdate").ToString())
                                 CType(rowExpBatch.FindControl("txtFbatchNo"), System.Web.UI.HtmlControls.HtmlInputText).Value = Trim(dtBatch.Rows(0).Item("itc_batchno"))
-                                If Not IsDBNull(Trim(dtBatch.Rows(0).Item("itd_expdate"))) Then
+                                If Not IsDBNull(dtBatch.Rows(0).Item("itd_expdate")) Then
                                     CType(rowExpBatch.FindControl("txtFexpDate"), System.Web.UI.HtmlControls.HtmlInputText).Value = New GenFunction().GetDateString(CDate(dtBatch.Rows(0).Item("itd_expdate")), "dd/MM/yyyy")
                                 End If
                             End If
@@ -1057,9 +1056,10 @@ Partial Class PharmacyStore_GRN
                     Dim dtnew As New List(Of BatchListWithOtherCharges)
                     For Each batchItem As BatchListWithOtherCharges In grvBatchesnew
                         ' Deletion keeps every row whose Slno differs from the argument. Survivors
-                        ' keep their numbers until the next postback renumbers them, so deleting 2
-                        ' of 1, 2, 3 binds 1 and 3.
+                        ' are renumbered 1..n as the next postback would, so deleting 2 of 1, 2, 3
+                        ' binds 1 and 2.
                         If (batchItem.Slno <> e.CommandArgument) Then
+                            batchItem.Slno = dtnew.Count + 1
                             dtnew.Add(batchItem)
                         End If
                     Next
@@ -1165,7 +1165,7 @@ Partial Class PharmacyStore_GRN
                             ' Same saved-batch rule as in AddRow; here the checkbox is switched
                             ' through its disabled attribute.
                             If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
-                                If hdnSavedBatches.Value.Contains(batchdeleteidentifierstring) Then
+                                If ContainsSavedKey(hdnSavedBatches.Value, batchdeleteidentifierstring) Then
                                     CType(rptPOPUPGrnBatches.Items(i).FindControl("imgDelete"), System.Web.UI.WebControls.ImageButton).Style.Add("display", "none")
                                     CType(rptPOPUPGrnBatches.Items(i).FindControl("chkofferitem"), System.Web.UI.WebControls.CheckBox).Attributes.Add("disabled", "disabled")
                                 Else
