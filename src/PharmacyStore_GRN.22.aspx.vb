@@ -42,7 +42,7 @@ Partial Public Class PharmacyStore_GRN
                     If editRows.Length <> 0 And hdnOtherChargesForItemMode.Value = "E" Then
                         hdnOtherChargesForItemMode.Value = ""
                         dr = editRows(0)
-                    ElseIf dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFChargesName"), HtmlInputText).Value & "'").Count = 0 Then
+                    ElseIf dt.Select("ChargesName='" & CType(ctlF.FindControl("txtFChargesName"), HtmlInputText).Value.Replace("'", "''") & "'").Count = 0 Then
                         dr = dt.NewRow
                         dr.Item("Slno") = dt.Rows.Count + 1
                         dt.Rows.Add(dr)
