@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 7-12 on a new GRN: item rows, the batch popup, item-wise and common charges, discounts and
+''' A new GRN's item entry: item rows, the batch popup, item-wise and common charges, discounts and
 ''' the tax reset. Amounts follow the page's own rules: a batch is worth qty x rate - discount + tax +
 ''' its charges; the seed's GST taxes carry an MRP tax %, so tax = (MRP x qty - discount) x % / 100,
 ''' and with GST an odd last paisa is raised by one.
@@ -8,7 +8,7 @@ Public Class ItemEntryTests
     Private Const Popup As String = "rptPOPUPGrnBatches"
 
     <Fact>
-    Public Sub Job7_ItemRowsAddEditDeleteAndTotals()
+    Public Sub ItemRowsAddEditDeleteAndTotals()
         Dim site = NewGrnWithTwoItems()
         AssertTotals(site, "2090.00", "246.00", "2336.00")
 
@@ -31,7 +31,7 @@ Public Class ItemEntryTests
     End Sub
 
     <Fact>
-    Public Sub Job8_BatchPopupRowsSelectShowResetAndClose()
+    Public Sub BatchPopupRowsSelectShowResetAndClose()
         Dim site As New GrnSite
         site.Open()
         site.Post("BTNbatchReset", Footer(1, "IT002", "Amoxicillin 500mg Capsule", "AMX500", "60", "95", 12))
@@ -84,7 +84,7 @@ Public Class ItemEntryTests
     End Sub
 
     <Fact>
-    Public Sub Job9_ItemWiseChargesRowsAndApply()
+    Public Sub ItemWiseChargesRowsAndApply()
         Dim site As New GrnSite
         site.Open()
         site.Post("BTNbatchReset", Footer(1, "IT002", "Amoxicillin 500mg Capsule", "AMX500", "60", "95", 12))
@@ -129,7 +129,7 @@ Public Class ItemEntryTests
     End Sub
 
     <Fact>
-    Public Sub Job10_CommonChargesRowsAndApply()
+    Public Sub CommonChargesRowsAndApply()
         Dim site As New GrnSite
         site.Open()
         AddItem(site, 1, "IT002", "Amoxicillin 500mg Capsule", "AMX500", 95, 12, {("B1", 10D, 60D), ("B2", 5D, 58D)}, handling:="30")
@@ -166,7 +166,7 @@ Public Class ItemEntryTests
     End Sub
 
     <Fact>
-    Public Sub Job11_DiscountOnEveryBatchAndItsDialogs()
+    Public Sub DiscountOnEveryBatchAndItsDialogs()
         Dim site = NewGrnWithTwoItems()
         site.Post("BTNforCalDiscount")
         Assert.False(DiscountDialog(site).Contains("display: none"), "display: none")
@@ -191,7 +191,7 @@ Public Class ItemEntryTests
     End Sub
 
     <Fact>
-    Public Sub Job12_ResetTaxRecomputesEnteredBatches()
+    Public Sub ResetTaxRecomputesEnteredBatches()
         Dim site As New GrnSite
         site.Open()
         site.Post("BTNbatchReset", Footer(1, "IT002", "Amoxicillin 500mg Capsule", "AMX500", "60", "95", 5))

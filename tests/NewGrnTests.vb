@@ -1,4 +1,4 @@
-''' <summary>Job 1: opening a new GRN.</summary>
+''' <summary>Opening a new GRN.</summary>
 Public Class NewGrnTests
     <Fact>
     Public Sub OpensANewGrnWithTodayNumberAndParameters()

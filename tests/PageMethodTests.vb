@@ -1,4 +1,4 @@
-''' <summary>Jobs 2-4: the page methods, called as the page's scripts call them, with the page's session.</summary>
+''' <summary>The page methods, called as the page's scripts call them, with the page's session.</summary>
 Public Class PageMethodTests
     Private Shared Function Answer(ByVal site As GrnSite, ByVal name As String, ByVal args As Object) As Object
         Dim json As New JavaScriptSerializer

@@ -1,4 +1,4 @@
-''' <summary>Jobs 5 and 6: purchase orders and temporary GRNs of supplier SU01 loaded into a new GRN.</summary>
+''' <summary>Purchase orders and temporary GRNs of supplier SU01 loaded into a new GRN.</summary>
 Public Class PurchaseOrderTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Jobs 13-14: saving a GRN (BTNSave), holding it (IMGhold), and the held GRNs (list, load, save).</summary>
+''' <summary>Saving a GRN (BTNSave), holding it (IMGhold), and the held GRNs (list, load, save).</summary>
 Public Class SaveHoldTests
     Private Const ItemRow As String = "rptGrnItems$ctl01$"
     Private Const SavedBatch As String = "rptGrnItems$ctl01$rptItemBatch$ctl01$"

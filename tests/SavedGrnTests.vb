@@ -1,4 +1,4 @@
-''' <summary>Jobs 15-18 on GRNs saved through the page: open one (edit, view), cancel it, convert it into a store issue,
+''' <summary>GRNs saved through the page: open one (edit, view), cancel it, convert it into a store issue,
 ''' print its barcodes.</summary>
 Public Class SavedGrnTests
     Private Const ItemRow As String = "rptGrnItems$ctl01$"
