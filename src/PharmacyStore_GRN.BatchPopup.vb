@@ -361,10 +361,10 @@ Partial Public Class PharmacyStore_GRN
                             ' button is hidden and its offer checkbox is locked. The check runs
                             ' only when hdnHeldPucSlNo is empty, zero or negative. Otherwise both
                             ' controls keep whatever state they were bound with.
-                            Dim itemRoundDisapllyAmt As String = Trim(CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFitemCode"), HtmlInputHidden).Value) & "-"
-                            itemRoundDisapllyAmt = itemRoundDisapllyAmt & CType(itemRow.FindControl("hidBatchNo"), HtmlInputHidden).Value
+                            Dim strItemNBatchNo As String = Trim(CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFitemCode"), HtmlInputHidden).Value) & "-"
+                            strItemNBatchNo = strItemNBatchNo & CType(itemRow.FindControl("hidBatchNo"), HtmlInputHidden).Value
                             If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
-                                If ContainsSavedKey(hdnSavedBatches.Value, itemRoundDisapllyAmt) Then
+                                If ContainsSavedKey(hdnSavedBatches.Value, strItemNBatchNo) Then
                                     CType(itemRow.FindControl("imgDelete"), ImageButton).Style.Add("display", "none")
                                     CType(itemRow.FindControl("chkofferitem"), CheckBox).Enabled = False
                                 Else

@@ -43,7 +43,7 @@ Partial Class PharmacyStore_GRN
             Dim mTaxtype_per, mTaxPerdbl As Double
             Dim taxonmrp As Object
             Dim ctrl As Control
-            Dim mStrTempGrnStateGstId As String
+            Dim mStrRowGrcSlno As String
 
             mStrGrcSelected = ""
             mStrGrcSlnoList = ""
@@ -269,17 +269,17 @@ Partial Class PharmacyStore_GRN
                 mBatchTotalAmount = 0.0
                 mBatchTotalTax = 0.0
                 For i = 0 To ds.Rows.Count - 1
-                    mStrTempGrnStateGstId = ""
+                    mStrRowGrcSlno = ""
                     If IsDBNull(ds.Rows(i).Item("GRC_SLNO")) = False Then
-                        mStrTempGrnStateGstId = Trim(CType(ds.Rows(i).Item("GRC_SLNO"), String))
+                        mStrRowGrcSlno = Trim(CType(ds.Rows(i).Item("GRC_SLNO"), String))
                     Else
-                        mStrTempGrnStateGstId = ""
+                        mStrRowGrcSlno = ""
                     End If
                     ' Rows whose GRC_SLNO already appears in the comma list of on-screen document
                     ' numbers are skipped, so a receipt loaded earlier is not loaded twice. Each
                     ' entry is matched whole, bounded by commas. A null GRC_SLNO gives an empty
                     ' string, and such rows are always skipped.
-                    If mStrTempGrnStateGstId = "" OrElse ("," + mStrGrcSlnoList).Contains("," + mStrTempGrnStateGstId + ",") Then
+                    If mStrRowGrcSlno = "" OrElse ("," + mStrGrcSlnoList).Contains("," + mStrRowGrcSlno + ",") Then
                         Continue For
                     End If
                     If IsDBNull(ds.Rows(i).Item("GRC_SLNO")) = False Then
