@@ -1038,7 +1038,6 @@ Partial Class PharmacyStore_GRN
             End With
 
 
-            'START 12_06_2019 MR-1487 IN ORDER TO AVOID THE REMOVAL OF OFFER ITEM 
             If Val(Trim(hdnHeldPucSlNo.Value)) <= 0 Then
                 ' Outside a held purchase, a batch already saved for this item cannot be deleted,
                 ' and its offer flag cannot be changed. Saved batches are found by their
@@ -1055,7 +1054,6 @@ Partial Class PharmacyStore_GRN
                     End If
                 Next
             End If
-            'END MR-1487 IN ORDER TO AVOID THE REMOVAL OF OFFER ITEM 
 
 
             If hidexpbatch.Value = "Y" Then
