@@ -60,7 +60,7 @@ Partial Class PharmacyStore_GRN
             '''''''''''''''''''''''''''''''''''''''''POQTY VALIDATION''''''''''''''''''''''''''''''''''''''''
             If CType(rptPOPUPGrnBatches.Items(j).FindControl("hidPdcType"), HtmlInputHidden).Value = "G" Then
                 Dim dQty As Double = 0
-                Dim iQty As Integer = 0
+                Dim iQty As Double = 0
                 dQty = Val(CType(rptPOPUPGrnBatches.Items(j).FindControl("txtqty"), HtmlInputText).Value.Trim)
                 iQty = 0
                 If CType(rptPOPUPGrnBatches.Items(j).FindControl("ddlqtyunit"), DropDownList).SelectedValue = "B" Then
@@ -76,7 +76,7 @@ Partial Class PharmacyStore_GRN
                 End If
                 iQty = dQty
                 Dim dtempQty As Double = Val(CType(rptPOPUPGrnBatches.Items(j).FindControl("hidTempPOQty"), HtmlInputHidden).Value.Trim)
-                Dim itempQty As Integer = 0
+                Dim itempQty As Double = 0
                 If CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoQtyUnit"), HtmlInputHidden).Value = "B" Then
                     If dtempQty Mod (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value) = 0 Then
                         dtempQty = dtempQty / (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value)
@@ -100,7 +100,7 @@ Partial Class PharmacyStore_GRN
                 'FREEQTY VALIDATION
                 Dim dFQty As Double = 0
                 Dim dtempFQty As Double = 0
-                Dim iFQty As Integer = 0
+                Dim iFQty As Double = 0
                 dFQty = Val(CType(rptPOPUPGrnBatches.Items(j).FindControl("txtfreeqty"), HtmlInputText).Value.Trim)
                 iFQty = 0
                 If CType(rptPOPUPGrnBatches.Items(j).FindControl("ddlfreeqtyunit"), DropDownList).SelectedValue = "B" Then
@@ -117,7 +117,7 @@ Partial Class PharmacyStore_GRN
                 iFQty = dFQty
 
                 dtempFQty = Val(CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoFreeQty"), HtmlInputHidden).Value.Trim)
-                Dim itempFQty As Integer = 0
+                Dim itempFQty As Double = 0
                 If CType(rptPOPUPGrnBatches.Items(j).FindControl("HidTempPoFreeQtyUnit"), HtmlInputHidden).Value = "B" Then
                     If dtempFQty Mod (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value) = 0 Then
                         dtempFQty = dtempFQty / (CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFPackQty"), HtmlInputHidden).Value * CType(rptGrnItems.Controls(rptGrnItems.Controls.Count - 1).Controls(0).FindControl("hidFStripQty"), HtmlInputHidden).Value)
