@@ -19,7 +19,8 @@ Partial Class PharmacyStore_GRN
             If Len(Trim(txtManufacturerName.Value)) <= 0 Then
                 hidManufacturerCode.Value = ""
             End If
-            If rptPurchaseOrder.Items.Count <= 0 Then
+            ' A list shown for another supplier or manufacturer is loaded again.
+            If rptPurchaseOrder.Items.Count <= 0 OrElse CStr(ViewState("PurchaseOrderFilter")) <> Trim(hidSupplierCode.Value) & "|" & Trim(hidManufacturerCode.Value) Then
                 LoadPOs()
             Else
                 Dim dtTable As New DataTable
@@ -32,7 +33,9 @@ Partial Class PharmacyStore_GRN
                     divPurchaseOrder.Attributes("style") = divPurchaseOrder.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
                 End If
             End If
+            ViewState("PurchaseOrderFilter") = Trim(hidSupplierCode.Value) & "|" & Trim(hidManufacturerCode.Value)
         Catch ex As Exception
+            _genFun.RunScript(Me, "ShowError('Warning','Unable to load purchase orders');", True)
             Dim genFun As New GenFunction
             genFun.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod.Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try

@@ -186,7 +186,8 @@ Partial Public Class PharmacyStore_GRN
             If Len(Trim(txtManufacturerName.Value)) <= 0 Then
                 hidManufacturerCode.Value = ""
             End If
-            If rptTemporaryGRN.Items.Count <= 0 Then
+            ' A list shown for another supplier or manufacturer is loaded again.
+            If rptTemporaryGRN.Items.Count <= 0 OrElse CStr(ViewState("TemporaryGRNFilter")) <> Trim(hidSupplierCode.Value) & "|" & Trim(hidManufacturerCode.Value) Then
                 LoadTemporaryGRN()
             Else
                 Dim mDataTable As New DataTable
@@ -201,7 +202,9 @@ Partial Public Class PharmacyStore_GRN
                     divTemporaryGRN.Attributes("style") = divTemporaryGRN.Style.Value ' Mono: Style.Remove skips the attribute, and Style ignores view state
                 End If
             End If
+            ViewState("TemporaryGRNFilter") = Trim(hidSupplierCode.Value) & "|" & Trim(hidManufacturerCode.Value)
         Catch ex As Exception
+            _genFun.RunScript(Me, "ShowError('Warning','Unable to load temporary GRN');", True)
             Dim objGenFun As New GenFunction
             objGenFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
