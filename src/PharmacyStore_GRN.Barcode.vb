@@ -138,20 +138,22 @@ Partial Public Class PharmacyStore_GRN
                         If purStrip = 0 Then purStrip = 1
                     End If
 
+                    Dim savedQty As Double = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY"))
+                    Dim savedFree As Double = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE"))
                     If purType = "B" Then
-                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY")) * purPack * purStrip
+                        Qty = savedQty * purPack * purStrip
                     ElseIf purType = "P" Then
-                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY")) * purStrip
+                        Qty = savedQty * purStrip
                     Else
-                        Qty = If(IsDBNull(dtSavedData.Rows(i)("PDN_QTY")), 0, dtSavedData.Rows(i)("PDN_QTY"))
+                        Qty = savedQty
                     End If
 
                     If freType = "B" Then
-                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE")) * purPack * purStrip
+                        Free = savedFree * purPack * purStrip
                     ElseIf freType = "P" Then
-                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE")) * purStrip
+                        Free = savedFree * purStrip
                     Else
-                        Free = If(IsDBNull(dtSavedData.Rows(i)("PDN_FREE")), 0, dtSavedData.Rows(i)("PDN_FREE"))
+                        Free = savedFree
                     End If
                     PurTotalQty = Qty + Free
 

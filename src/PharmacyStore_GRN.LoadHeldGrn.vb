@@ -588,8 +588,9 @@ Partial Class PharmacyStore_GRN
                                         ' Every PO value below is read from row 0 of the PO
                                         ' result, narrowed to this item's rows when it has any.
                                         POdttbl = New PharmacyStoreBLL().GetSelectPOdetails(Trim(detaildttbl.Rows(indx)("PDC_DOCNO")), "S")
-                                        If POdttbl.Select("[IT_CODE]='" + Trim(detaildttbl.Rows(indx)("IT_CODE")) + "'").Count > 0 Then
-                                            POdttbl = POdttbl.Select("[IT_CODE]='" + Trim(detaildttbl.Rows(indx)("IT_CODE")) + "'").CopyToDataTable
+                                        Dim drItemLines As DataRow() = POdttbl.Select("[IT_CODE]='" + Trim(detaildttbl.Rows(indx)("IT_CODE")) + "'")
+                                        If drItemLines.Count > 0 Then
+                                            POdttbl = drItemLines.CopyToDataTable
                                         End If
                                         If POdttbl.Rows.Count > 0 Then
                                             If Not IsDBNull(POdttbl.Rows(0)("ITC_PURTYPE")) Then

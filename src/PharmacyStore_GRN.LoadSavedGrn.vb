@@ -713,8 +713,9 @@ Partial Class PharmacyStore_GRN
                                             ' the lookup line for this item is read; when none
                                             ' matches, the block below is skipped as well.
                                             dtPoBal = mPharmacyStoreBLL.GetSelectPOdetails(Trim(GRNmaster.Rows(grncnt)("PDC_DOCNO")), "S")
-                                            If dtPoBal.Select("[IT_CODE]='" & GrnitemRow.ItemCode & "'").Count > 0 Then
-                                                dtPoBal = dtPoBal.Select("[IT_CODE]='" & GrnitemRow.ItemCode & "'").CopyToDataTable
+                                            Dim drItemLines As DataRow() = dtPoBal.Select("[IT_CODE]='" & GrnitemRow.ItemCode & "'")
+                                            If drItemLines.Count > 0 Then
+                                                dtPoBal = drItemLines.CopyToDataTable
                                             Else
                                                 dtPoBal.Clear()
                                             End If
