@@ -61,7 +61,8 @@ Partial Class PharmacyStore_GRN
 
             ' hidTotalDecimal must hold a number here, because CInt fails on empty text. In
             ' btnBatchClose_Click, Val turns empty text into 0 decimals instead.
-            txtFcalculatedValue.Value = FormatNumber(Val(txtFcalculatedValue.Value) + otdAmount, CInt(hidTotalDecimal.Value), , , TriState.False)
+            ' The charges applied last time are taken off first, so applying again replaces them.
+            txtFcalculatedValue.Value = FormatNumber(Val(txtFcalculatedValue.Value) - Val(CType(theCtrlItem.FindControl("hidFOtherChargesCalculated"), HtmlInputHidden).Value) + otdAmount, CInt(hidTotalDecimal.Value), , , TriState.False)
             Dim hidFOtherChargesCalculated As HtmlInputHidden = theCtrlItem.FindControl("hidFOtherChargesCalculated")
             hidFOtherChargesCalculated.Value = otdAmount
             Dim txtFmrp As HtmlInputText = theCtrlItem.FindControl("txtFmrp")
@@ -72,6 +73,11 @@ Partial Class PharmacyStore_GRN
             otdAmount = 0
             Dim theCtrlItem As Control = rptPOPUPGrnBatches.Controls(rptPOPUPGrnBatches.Controls.Count - 1).Controls(0)
             Dim hidFOtherChargesCalculated As HtmlInputHidden = theCtrlItem.FindControl("hidFOtherChargesCalculated")
+            ' The earlier charges are taken off the entry row's value.
+            If Val(hidFOtherChargesCalculated.Value) <> 0 Then
+                Dim txtFcalculatedValue As HtmlInputText = theCtrlItem.FindControl("txtFcalculatedValue")
+                txtFcalculatedValue.Value = FormatNumber(Val(txtFcalculatedValue.Value) - Val(hidFOtherChargesCalculated.Value), CInt(hidTotalDecimal.Value), , , TriState.False)
+            End If
             hidFOtherChargesCalculated.Value = otdAmount
             Dim txtFmrp As HtmlInputText = theCtrlItem.FindControl("txtFmrp")
             Dim txtFmrpid As String = txtFmrp.ClientID

@@ -352,10 +352,9 @@ Partial Public Class PharmacyStore_GRN
                     Else
                         newItem.ItemCode = ""
                     End If
-                    ' The running tax and value totals reset only when the item code changes from
-                    ' the previous row. Consecutive rows for the same item from different POs
-                    ' therefore add up: 100 then 50 gives the second row a total of 150.
-                    If strItemCodeCheck <> newItem.ItemCode And strItemCodeCheck <> "" Then
+                    ' The tax and value totals start again on every row after the first, as each PO
+                    ' row is its own grid line with one batch, even for the same item in another PO.
+                    If strItemCodeCheck <> "" Then
                         SumTotalAmt = 0 : SumTaxAmt = 0
                     End If
 
@@ -808,7 +807,7 @@ Partial Public Class PharmacyStore_GRN
                         End If
                     Next
                     If blnAddItem Then
-                        ' These are the running sums from 320, not this row's own figures alone.
+                        ' These are this row's own figures, summed since the reset above.
                         newItem.TaxAmount = FormatNumber(SumTaxAmt, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         newItem.TotalAmount = FormatNumber(SumTotalAmt, hidTotalDecimal.Value, TriState.UseDefault, TriState.UseDefault, TriState.False)
                         lstGrnItems.Add(newItem)

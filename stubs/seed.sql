@@ -69,10 +69,11 @@ INSERT INTO POMASTER (POC_SLNO, PO_NO, POD_DATE, SU_CODE, ST_CODE, POC_MFCODE, P
     (102, 'PO/26/0102', '2026-12-05 00:00:00', 'SU01', 'ST01', '', '',    'Y', 'N', 'N'),
     (103, 'PO/26/0103', '2026-12-08 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
     (104, 'PO/26/0104', '2026-12-09 00:00:00', 'SU02', 'ST01', '', 'U01', 'Y', 'Y', 'N'),
-    -- 105 and 106 approved, 107 waiting for approval (SU01): the purchase order tests' own.
+    -- 105, 106 and 108 approved, 107 waiting for approval (SU01): the purchase order tests' own.
     (105, 'PO/26/0105', '2026-12-11 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
     (106, 'PO/26/0106', '2026-12-12 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N'),
-    (107, 'PO/26/0107', '2026-12-13 00:00:00', 'SU01', 'ST01', '', '',    'Y', 'N', 'N');
+    (107, 'PO/26/0107', '2026-12-13 00:00:00', 'SU01', 'ST01', '', '',    'Y', 'N', 'N'),
+    (108, 'PO/26/0108', '2026-12-14 00:00:00', 'SU01', 'ST01', '', 'U01', 'Y', 'N', 'N');
 
 -- Line value = quantity x rate - discount + tax + item-wise charges (POITEMCHARGES).
 INSERT INTO PODETAIL (POC_SLNO, IT_CODE, PDN_QTY, PDN_FREE, PDN_RATE, PDN_MRP, PDN_ORIGINALMRP, PDN_DISPER, PDN_DISAMT, PDN_VALUE, POTAX,
@@ -86,7 +87,8 @@ INSERT INTO PODETAIL (POC_SLNO, IT_CODE, PDN_QTY, PDN_FREE, PDN_RATE, PDN_MRP, P
     (105, 'IT001', 30, 0, 12, 20, 20, 0, 0, 403.2, 'GST12', 0, 0, 21.6, 6, 21.6, 6),
     (105, 'IT005', 2, 0, 600, 750, 750, 0, 0, 1280, 'GST5', 0, 0, 30, 2.5, 30, 2.5),
     (106, 'IT002', 10, 0, 60, 95, 95, 0, 0, 672, 'GST12', 0, 0, 36, 6, 36, 6),
-    (107, 'IT004', 50, 0, 4.5, 8, 8, 0, 0, 252, 'GST12', 0, 0, 13.5, 6, 13.5, 6);
+    (107, 'IT004', 50, 0, 4.5, 8, 8, 0, 0, 252, 'GST12', 0, 0, 13.5, 6, 13.5, 6),
+    (108, 'IT005', 1, 0, 600, 750, 750, 0, 0, 630, 'GST5', 0, 0, 15, 2.5, 15, 2.5);
 
 INSERT INTO POCOMMONCHARGES (POC_SLNO, CH_CODE, PON_AMOUNT) VALUES (101, 'CH01', 150), (103, 'CH01', 100),
     (105, 'CH01', 50), (106, 'CH01', 40), (106, 'CH02', 30);

@@ -21,12 +21,16 @@ Public Class PurchaseOrderTests
     <Fact>
     Public Sub PicksLinesOfThePurchaseOrdersFromThePOList()
         Dim site = OpenList("BTNfrmPO")
-        site.Post("BTNloadPurchaseOrder", Pick(site, "rptPurchaseOrder", "hidPOSLNO", "hidpoSelect", "105", "106"))
+        site.Post("BTNloadPurchaseOrder", Pick(site, "rptPurchaseOrder", "hidPOSLNO", "hidpoSelect", "105", "106", "108"))
         site.Post("BTNactivateYesNo", New Dictionary(Of String, String) From {{"hdnYesNo", "Y"}})
         Assert.Equal("", Lines(site))
         site.Post("BTNRefreshPOList")
-        site.Post("BTNloadPOList", Pick(site, "rptPOList", "hidITCODE", "hidPOitemSelect", "IT005"))
-        Assert.Equal("105 IT005", Lines(site))
+        Dim picked = Pick(site, "rptPOList", "hidITCODE", "hidPOitemSelect", "IT005")
+        picked(Row(site, "rptPOList", "hidPOCSLNO", "108") & "$hidPOitemSelect") = "Y"
+        site.Post("BTNloadPOList", picked)
+        Assert.Equal("105 IT005, 108 IT005", Lines(site))
+        ' Each line's total is its own PO line's value.
+        Assert.Equal("630.00", Label(site, "rptGrnItems_ctl02_lblTotalAmount_1"))
         Assert.False(site.Html.Contains("id=""divPOList"""), "PO list still shown")
     End Sub
 
