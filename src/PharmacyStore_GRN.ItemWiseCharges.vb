@@ -59,11 +59,11 @@ Partial Class PharmacyStore_GRN
 
             Dim txtFcalculatedValue As HtmlInputText = theCtrlItem.FindControl("txtFcalculatedValue")
 
+            Dim hidFOtherChargesCalculated As HtmlInputHidden = theCtrlItem.FindControl("hidFOtherChargesCalculated")
             ' hidTotalDecimal must hold a number here, because CInt fails on empty text. In
             ' btnBatchClose_Click, Val turns empty text into 0 decimals instead.
             ' The charges applied last time are taken off first, so applying again replaces them.
-            txtFcalculatedValue.Value = FormatNumber(Val(txtFcalculatedValue.Value) - Val(CType(theCtrlItem.FindControl("hidFOtherChargesCalculated"), HtmlInputHidden).Value) + otdAmount, CInt(hidTotalDecimal.Value), , , TriState.False)
-            Dim hidFOtherChargesCalculated As HtmlInputHidden = theCtrlItem.FindControl("hidFOtherChargesCalculated")
+            txtFcalculatedValue.Value = FormatNumber(Val(txtFcalculatedValue.Value) - Val(hidFOtherChargesCalculated.Value) + otdAmount, CInt(hidTotalDecimal.Value), , , TriState.False)
             hidFOtherChargesCalculated.Value = otdAmount
             Dim txtFmrp As HtmlInputText = theCtrlItem.FindControl("txtFmrp")
             Dim txtFmrpid As String = txtFmrp.ClientID
